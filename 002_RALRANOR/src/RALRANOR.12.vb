@@ -412,9 +412,6 @@ Partial Public Class RALRANOR
         ' Carico il Path del Database
         TextBox61.Text = Application.StartupPath & "\Database.mdb"
 
-        ' Eseguo le Personalizzazioni
-        Personalizzazioni()
-
         Panel23.AutoScroll = True
         Panel23.VerticalScroll.Visible = True
         Panel23.HorizontalScroll.Visible = False

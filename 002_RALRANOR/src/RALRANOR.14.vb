@@ -109,7 +109,7 @@ Partial Public Class RALRANOR
             stringaSQL &= "DataRimborso,NumCassaRimborso,NumDocRimborso,Piva)"
             stringaSQL += " VALUES "
             stringaSQL &= "(" & IDDocInvio & "," & IDDocRimb & ",'" & strAppoggio & "',"
-            stringaSQL &= "'" & DateTimePicker2.Value.Date.ToString.Substring(0, 10) & "','" & TextBox9.Text.Replace("'", "''") & "'," & TextBox11.Text.Replace("'", "''") & ",'" & TextBox13.Text.Replace("'", "''") & "')"
+            stringaSQL &= "'" & DateTimePicker2.Value.Date.ToString.Substring(0, 10) & "','" & TextBox9.Text.Replace("'", "''") & "','" & TextBox11.Text.Replace("'", "''") & "','" & TextBox13.Text.Replace("'", "''") & "')"
 
             'Creao il comando
             Dim comando2 As New OleDb.OleDbCommand(stringaSQL, objConnection)
@@ -180,8 +180,10 @@ Partial Public Class RALRANOR
         cod = FileXML
         targetZip = Application.StartupPath & "\SistemaTS\"
 
-        If IO.File.Exists(Application.StartupPath & "\SistemaTS\" & sProtocollo & ".cvs") Then
-            IO.File.Delete(Application.StartupPath & "\SistemaTS\" & sProtocollo & ".cvs")
+        ' The archive SistemaTS\Errore-730MEF-prot.<protocol>.zip holds <protocol>.csv.
+        Dim csvProtocollo As String = cod.Replace("Errore-730MEF-prot.", "").Replace(".zip", ".csv")
+        If IO.File.Exists(csvProtocollo) Then
+            IO.File.Delete(csvProtocollo)
         End If
 
         ZipFile.ExtractToDirectory(cod, targetZip)
@@ -234,6 +236,7 @@ Partial Public Class RALRANOR
 
             'Valido l'xml che ho creato
             If Not ValidateXML(NomeFile) Then
+                MsgBox("File XML non conforme, controllare i dati inseriti!" & vbNewLine & sErrori, MsgBoxStyle.Critical)
                 InvioDati = 0
                 Exit Function
             End If

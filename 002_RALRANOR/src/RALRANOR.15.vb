@@ -125,7 +125,7 @@ PROC_ERR:
     ''' Linking runs first so that inserts just matched to a receipt are already counted when the
     ''' list is rebuilt.
     ''' </summary>
-    Private Sub Button11_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Button11_Click(sender As System.Object, e As System.EventArgs) Handles Button11.Click
         FixElenco()
         RiempiLista()
     End Sub
@@ -194,7 +194,7 @@ PROC_ERR:
                     IDVERO = reader2.Item(1)
                     reader2.Close()
 
-                    SQL = "UPDATE SistemaTSGestione SET IDDocumento=" & IDVERO & " WHERE IDDocumento=0 AND TipoDiOperazione='I' AND CodiceFiscale='" & NumeroTesseraSanitaria.Replace("'", "''") & "' AND DataOperazione=#" & Datavendita & "#"
+                    SQL = "UPDATE SistemaTSGestione SET IDDocumento=" & IDVERO & " WHERE IDDocumento=0 AND TipoDiOperazione='I' AND CodiceFiscale='" & NumeroTesseraSanitaria.Replace("'", "''") & "' AND DataOperazione=#" & Datavendita.Month & "/" & Datavendita.Day & "/" & Datavendita.Year & "#"
                     cmd3 = New OleDbCommand(SQL, objConnection)
                     reader3 = CType(cmd3.ExecuteScalar, OleDbDataAdapter)
 
@@ -521,7 +521,7 @@ PROC_ERR:
             DataGridView1(6, DataGridView1.RowCount - 1).Value = ""
         End If
     End Sub
-    Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellClick
         ' CurrentRow is read in ClickTab1, so an empty grid must not reach it.
         If DataGridView1.RowCount > 0 Then
             ClickTab1()

@@ -296,7 +296,7 @@ Partial Public Class RALRANOR
                 objConnection.Close()
             End If
         Else
-            TextBox39.Text = "Error"
+            TextBox39.Text = "Errore"
             TextBox35.Text = ""
             TextBox36.Text = ""
             TextBox37.Text = ""
@@ -413,10 +413,9 @@ Partial Public Class RALRANOR
     End Sub
 
     Private Sub EsplicitaErrore()
-        ' Turns the service error code held in TextBox32 into a readable message in TextBox33.
-        ' Nothing in this part sets TextBox32, so its value at call time decides the message.
-        ' Codes not listed here leave TextBox33 unchanged.
-        Select Case TextBox32.Text
+        ' Turns the send outcome code shown in TextBox38 ("Codice Invio") into a readable message
+        ' in TextBox33. Codes not listed here leave TextBox33 unchanged.
+        Select Case TextBox38.Text
             Case ""
                 TextBox33.Text = ""
             Case "002"
@@ -466,7 +465,7 @@ Partial Public Class RALRANOR
 #End Region
 
 #Region "Selezione Item di DataGrid"
-    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub DataGridView1_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
 
     End Sub
 #End Region

@@ -6,8 +6,6 @@ Imports System.ServiceModel
 Partial Public Class RALRANOR
     Inherits System.Windows.Forms.Form
 
-    Dim UsernameP, PasswordP, PinCodeP, CodRegione, CodASL, CodSSA, CodFiscP, PivaP, RagSociale, Indirizzo, Nciv, CAP, Comune, Provincia, Telefono, _
-        RegMinSanITCA, TestoXML, opzionale1, opzionale2, opzionale3 As String
 
 
     Private Sub VisualScontrinoGestione()
@@ -303,7 +301,7 @@ Partial Public Class RALRANOR
             Return False
         End If
     End Function
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         ConnessioneInternet()
         Cursor = Cursors.WaitCursor
         If TextBoxInternetCheck.Text = "0" Then MsgBox("Impossibile procedere. Nessun Collegamento Internet!", MsgBoxStyle.Exclamation) : Cursor = Cursors.Default : Exit Sub
@@ -354,11 +352,11 @@ Partial Public Class RALRANOR
                 ' The SistemaTS folder must already exist under the startup path, because
                 ' FileStream does not create directories; the outer Catch reports the failure.
                 ' FileMode.Create overwrites an earlier receipt with the same name.
-                Dim fstCertificato As New FileStream(Application.StartupPath & "\SistemaTS\Ric_" & TextBox44.Text & ".pdf", FileMode.Create)
+                Dim fstCertificato As New FileStream(Application.StartupPath & "\SistemaTS\Ric_" & TextBox39.Text & ".pdf", FileMode.Create)
                 fstCertificato.Write(byteArrayCertificato, 0, byteArrayCertificato.Length)
                 fstCertificato.Close()
                 Try
-                    Process.Start(Application.StartupPath & "\SistemaTS\Ric_" & TextBox44.Text & ".pdf")
+                    Process.Start(Application.StartupPath & "\SistemaTS\Ric_" & TextBox39.Text & ".pdf")
                 Catch ex As Exception
                     MessageBox.Show(ex.Message)
                 End Try
@@ -371,7 +369,7 @@ Partial Public Class RALRANOR
     End Sub
 
 
-    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel2_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel2.LinkClicked
         Try
             Process.Start(LinkCredenziali)
             MsgBox("Prima di compilare i campi per la richiesta delle credenziali, premere il tasto 'F5'.", MsgBoxStyle.Information)
@@ -379,14 +377,14 @@ Partial Public Class RALRANOR
             MsgBox("Impossibile connettersi al sito 'Progetto Tessera Sanitaria'" & vbCrLf & "(https://sistemats5.sanita.finanze.it/P730CensimentoRegistrazioneWeb/pages/includes/ottico.jsf)", MsgBoxStyle.Critical)
         End Try
     End Sub
-    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
         Try
             Process.Start("http://www.supporto.example")
         Catch ex As Exception
             MsgBox("Impossibile connettersi al sito 'www.supporto.example'")
         End Try
     End Sub
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         VisualXMLGestione()
 
         ' The XML is built and shown even in demo mode; only the export is blocked.
@@ -404,18 +402,19 @@ Partial Public Class RALRANOR
             If ValidateXML(path) = False Then MsgBox("File XML non conforme, controllare i dati inseriti!", MsgBoxStyle.Critical) : Exit Sub
 
             Cursor = Cursors.WaitCursor
-            FolderBrowserDialog2.ShowDialog()
-            If FolderBrowserDialog2.SelectedPath <> "" Then
-                ' The date's "/" characters are replaced because they are not allowed in file
-                ' names. AppendAllText adds to an existing file of the same name instead of
-                ' replacing it.
-                File.AppendAllText(FolderBrowserDialog2.SelectedPath & "\" & TextBox20.Text & "_" & Operazione & "_" & TextBox23.Text & "_" & TextBox21.Text & "_" & DateTimePicker0.Value.ToString.Substring(0, 10).Replace("/", "-") & ".xml", TestoXML)
+            If FolderBrowserDialog2.ShowDialog() = DialogResult.OK AndAlso FolderBrowserDialog2.SelectedPath <> "" Then
+                ' The file is named after the selected document, like the sent one. The date's "/"
+                ' characters are replaced because they are not allowed in file names, and an
+                ' earlier export of the same document is replaced.
+                Dim FileEsportato As String = FolderBrowserDialog2.SelectedPath & "\" & TesseraS & "_" & Operazione & "_" & NumScontrino & "_" & Cassa & "_" & DataDoc.ToString.Substring(0, 10).Replace("/", "-") & ".xml"
+                If File.Exists(FileEsportato) = True Then File.Delete(FileEsportato)
+                File.AppendAllText(FileEsportato, TestoXML)
                 MsgBox("File Esportato.", MsgBoxStyle.Information)
             End If
         End If
         Cursor = Cursors.Default
     End Sub
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Try
             ' Failures to start the assistance program are ignored.
             Process.Start(Application.StartupPath & "/TORVALIOAssistenza.exe", "open")

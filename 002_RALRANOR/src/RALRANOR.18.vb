@@ -116,17 +116,17 @@ Partial Public Class RALRANOR
             Button4.ForeColor = Color.White
         End If
     End Sub
-    Private Sub TabPage1_Enter(sender As Object, e As EventArgs)
+    Private Sub TabPage1_Enter(sender As Object, e As EventArgs) Handles TabPage1.Enter
         Timer1.Interval = 1
         Timer1.Start()
     End Sub
 
-    Private Sub TabPage1_Leave(sender As Object, e As EventArgs)
+    Private Sub TabPage1_Leave(sender As Object, e As EventArgs) Handles TabPage1.Leave
         Button4.ForeColor = Color.White
         Timer1.Stop()
     End Sub
 
-    Private Sub TextBox34_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox34_TextChanged(sender As Object, e As EventArgs) Handles TextBox34.TextChanged
         If TextBox34.Text = "" Then
             TextBox35.Text = ""
         End If
@@ -314,7 +314,7 @@ Partial Public Class RALRANOR
         End Try
     End Sub
 
-    Private Sub Label48_Click(sender As Object, e As EventArgs)
+    Private Sub Label48_Click(sender As Object, e As EventArgs) Handles Label48.Click
         Try
             Process.Start("http://vendor-site.example/")
         Catch ex As Exception
@@ -334,7 +334,7 @@ Partial Public Class RALRANOR
         End Try
     End Sub
 
-    Private Sub PictureBox2_Click(sender As Object, e As EventArgs)
+    Private Sub PictureBox2_Click(sender As Object, e As EventArgs) Handles PictureBox2.Click
         Try
             Process.Start("http://sistemats1.sanita.finanze.it/wps/portal/portalets/sistematsinforma/730%20-%20Spese%20sanitarie")
         Catch ex As Exception

@@ -61,10 +61,9 @@ Partial Public Class RALRANOR
     Dim RichiestaAGG As Integer = 0
     Dim dataletta As Integer = 0
     ''' <summary>
-    ''' This reads two characters at offset 20 of the OS version text and drops any dot. It throws
-    ''' if that text is shorter than 22 characters.
+    ''' The major number of the OS version (5 on Windows XP).
     ''' </summary>
-    Dim OSVersion As Integer = Int(Environment.OSVersion.ToString.Substring(20, 2).Replace(".", ""))
+    Dim OSVersion As Integer = Environment.OSVersion.Version.Major
     ''' <summary>
     ''' Test hosts differ from the production hosts below only by the "Test" in the host name. The
     ''' paths are the same.

@@ -14,7 +14,7 @@ Partial Public Class RALRANOR
 
         If CheckBox18.Checked = True Then
             'Caricamento File da CD
-            CaricaFilePazzaglia(TextBox50.Text)
+            CaricaFileIxvero(TextBox50.Text)
         Else
             'Caricamento data la marca
 

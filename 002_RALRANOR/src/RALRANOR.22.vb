@@ -128,7 +128,7 @@ Partial Public Class RALRANOR
     ''' Richiedere" matches none of "W", "E" or "S" and reaches the last check. Only the exact text
     ''' "000" counts as passed.
     ''' </summary>
-    Private Sub TextBox58_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox58_TextChanged(sender As Object, e As EventArgs) Handles TextBox58.TextChanged
         If TextBox58.Text = "Da Richiedere" Then
             TextBox57.Text = ""
         End If
@@ -152,7 +152,7 @@ Partial Public Class RALRANOR
         End If
     End Sub
 
-    Private Sub Button30_Click(sender As Object, e As EventArgs)
+    Private Sub Button30_Click(sender As Object, e As EventArgs) Handles Button30.Click
         RichiediCVSsingolo()
     End Sub
 
@@ -198,7 +198,7 @@ Partial Public Class RALRANOR
     ''' CheckedChanged also fires on uncheck, so the grid is cleared both when leaving and when
     ''' entering this register. Only the checked state loads its settings.
     ''' </summary>
-    Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton15_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton15.CheckedChanged
         DataGridView6.Rows.Clear()
         If RadioButton15.Checked = True Then
             PictureBox8.Image = PictureBox10.Image
@@ -220,7 +220,7 @@ Partial Public Class RALRANOR
         End If
     End Sub
 
-    Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton16_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton16.CheckedChanged
         DataGridView6.Rows.Clear()
         If RadioButton16.Checked = True Then
             PictureBox8.Image = PictureBox11.Image
@@ -245,7 +245,7 @@ Partial Public Class RALRANOR
     ''' of OpzioniCassa gets the name. If no register has been chosen yet, an empty string is
     ''' stored.
     ''' </summary>
-    Private Sub Button31_Click(sender As Object, e As EventArgs)
+    Private Sub Button31_Click(sender As Object, e As EventArgs) Handles Button31.Click
         If objConnection.State = ConnectionState.Closed Then objConnection.Open()
 
         Dim sqlStringa As String = "UPDATE OpzioniCassa SET NomeCassa=?"
@@ -280,7 +280,7 @@ Partial Public Class RALRANOR
         If objConnection.State = ConnectionState.Open Then objConnection.Close()
 
         ' The names must match exactly the NomeCassa values that Button31 stores. An unknown name
-        ' selects no radio button. "Edit EPM" and "Spot MCT" both select RadioButton88.
+        ' selects no radio button.
         Select Case Cassa
             Case "RCH Touch Me"
                 RadioButton15.Checked = True
@@ -294,7 +294,7 @@ Partial Public Class RALRANOR
                 RadioButton24.Checked = True
             Case "Ditron Quadra"
                 RadioButton25.Checked = True
-            Case "XML Multiplo"
+            Case "Xml Multiplo"
                 RadioButton26.Checked = True
             Case "KUBE F"
                 RadioButton28.Checked = True
@@ -370,7 +370,7 @@ Partial Public Class RALRANOR
                 RadioButton83.Checked = True
             Case "Custom Big Plus"
                 RadioButton84.Checked = True
-            Case "RCH ASSO"
+            Case "RCH Asso"
                 RadioButton85.Checked = True
             Case "Ditron Ideal"
                 RadioButton86.Checked = True
@@ -379,13 +379,27 @@ Partial Public Class RALRANOR
             Case "Edit EPM"
                 RadioButton88.Checked = True
             Case "Spot MCT"
-                RadioButton88.Checked = True
+                RadioButton89.Checked = True
             Case "CK SCAH MAXI"
                 RadioButton90.Checked = True
             Case "Microlec EDOPlus"
                 RadioButton91.Checked = True
             Case "Microlec Helios"
                 RadioButton92.Checked = True
+            Case "Olivetti Form 200 Plus"
+                RadioButton93.Checked = True
+            Case "DTR DCASH RT PLUS"
+                RadioButton94.Checked = True
+            Case "Ital Retail Nice"
+                RadioButton95.Checked = True
+            Case "DCASH PLUS WIFI"
+                RadioButton96.Checked = True
+            Case "Ditron IT X"
+                RadioButton97.Checked = True
+            Case "RCH Print F"
+                RadioButton98.Checked = True
+            Case "Big 3 Touch"
+                RadioButton99.Checked = True
         End Select
         Try
             ComboBox4.SelectedItem = Cassa
@@ -398,7 +412,7 @@ Partial Public Class RALRANOR
     ''' Same request as RichiediCVSsingolo for the protocol in TextBox39, but the result goes to the
     ''' CodER column of SistemaTSEsito.
     ''' </summary>
-    Private Sub Button32_Click(sender As Object, e As EventArgs)
+    Private Sub Button32_Click(sender As Object, e As EventArgs) Handles Button32.Click
         Dim CodErr As String = ""
 
         If TextBox39.Text = "" Then
@@ -423,7 +437,7 @@ Partial Public Class RALRANOR
     ''' The protocol is taken from column index 2 of the grid's current row, and the result goes to
     ''' InvioDaXML. With no current row, CurrentRow is Nothing and this line throws.
     ''' </summary>
-    Private Sub Button33_Click(sender As Object, e As EventArgs)
+    Private Sub Button33_Click(sender As Object, e As EventArgs) Handles Button33.Click
         Dim CodErr As String = ""
         If DataGridView4.Item(2, DataGridView4.CurrentRow.Index).Value <> "" Then
             CodErr = RecuperaDettaglioErroreCassa(DataGridView4.Item(2, DataGridView4.CurrentRow.Index).Value)
@@ -446,7 +460,7 @@ Partial Public Class RALRANOR
     ''' Same mapping as TextBox58_TextChanged, but without the final "Da Richiedere" check. That
     ''' value leaves TextBox59 blank here.
     ''' </summary>
-    Private Sub TextBox60_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox60_TextChanged(sender As Object, e As EventArgs) Handles TextBox60.TextChanged
         If TextBox60.Text = "Da Richiedere" Then
             TextBox59.Text = ""
         End If
@@ -471,7 +485,7 @@ Partial Public Class RALRANOR
     ''' This register is imported from an XLS export rather than TXT. Its marker strings are labels
     ''' and a spaced "EURO", and StringadiControllo differs from all five of them.
     ''' </summary>
-    Private Sub RadioButton20_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton20_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton20.CheckedChanged
         DataGridView6.Rows.Clear()
         If RadioButton20.Checked = True Then
             PictureBox8.Image = PictureBox12.Image

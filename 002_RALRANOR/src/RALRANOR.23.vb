@@ -327,7 +327,7 @@ Partial Public Class RALRANOR
 #End Region
 
 #Region "Maschera Importazione ed esportazione dei Dati"
-    Private Sub Button34_Click(sender As Object, e As EventArgs)
+    Private Sub Button34_Click(sender As Object, e As EventArgs) Handles Button34.Click
         EsportaDB()
     End Sub
 
@@ -377,7 +377,7 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub Button36_Click(sender As Object, e As EventArgs)
+    Private Sub Button36_Click(sender As Object, e As EventArgs) Handles Button36.Click
 
         OpenFileDialog1.ShowDialog()
         Dim PercorsoEsportazione As String = OpenFileDialog1.FileName
@@ -446,7 +446,7 @@ Partial Public Class RALRANOR
         End Try
     End Function
 
-    Private Sub Button35_Click(sender As Object, e As EventArgs)
+    Private Sub Button35_Click(sender As Object, e As EventArgs) Handles Button35.Click
 
         If TextBox62.Text = "" Then
             MsgBox("Nessun Database Selezionato!", MsgBoxStyle.Exclamation)
@@ -503,7 +503,7 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub RadioButton21_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub RadioButton21_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton21.CheckedChanged
 
         ' The grid is cleared on every change, including when the option is unchecked.
         DataGridView6.Rows.Clear()

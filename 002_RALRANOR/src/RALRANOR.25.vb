@@ -145,7 +145,7 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub Button37_Click(sender As Object, e As EventArgs)
+    Private Sub Button37_Click(sender As Object, e As EventArgs) Handles Button37.Click
         If TextBox56.Text = "" Then
             MsgBox("Nessun Documento Selezionato!", 48 + 0)
             Exit Sub
@@ -300,7 +300,7 @@ Partial Public Class RALRANOR
         Timer3.Stop()
     End Sub
 
-    Private Sub CheckBox18_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox18_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox18.CheckedChanged
 
         If CheckBox18.Checked = True Then
             Label57.Text = "File esportato da Fatture"
@@ -330,7 +330,7 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub NumericUpDown6_Leave(sender As Object, e As EventArgs)
+    Private Sub NumericUpDown6_Leave(sender As Object, e As EventArgs) Handles NumericUpDown6.Leave
 
         If IsNumeric(NumericUpDown6.Value) = False Then
             NumericUpDown6.Value = 0.00
@@ -338,7 +338,7 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub NumericUpDown6_ValueChanged(sender As Object, e As EventArgs)
+    Private Sub NumericUpDown6_ValueChanged(sender As Object, e As EventArgs) Handles NumericUpDown6.ValueChanged
 
     End Sub
 
@@ -359,17 +359,17 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub TextBox63_Leave(sender As Object, e As EventArgs)
+    Private Sub TextBox63_Leave(sender As Object, e As EventArgs) Handles TextBox63.Leave
         ' The text is uppercased when the field loses focus, which happens before a button click.
         ' The check and the saved value therefore both see uppercase text.
         TextBox63.Text = TextBox63.Text.ToUpper()
     End Sub
 
-    Private Sub TextBox63_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox63_TextChanged(sender As Object, e As EventArgs) Handles TextBox63.TextChanged
 
     End Sub
 
-    Private Sub Button38_Click(sender As Object, e As EventArgs)
+    Private Sub Button38_Click(sender As Object, e As EventArgs) Handles Button38.Click
         ' Deletion is blocked when column 8 holds any value, while editing checks the status in
         ' column 6.
         If DataGridView6.Item(8, DataGridView6.CurrentRow.Index).Value <> "" Then

@@ -566,7 +566,7 @@ Partial Public Class RALRANOR
         If errdati > 0 Then
             MsgErrdati = vbCrLf & vbCrLf & "Scontrini Corrotti nel file " & errdati
         End If
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da RCH : " & ContatoreStoricoTempCassa & MsgErrdati, MsgBoxStyle.Information)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da MCT Over Globe : " & ContatoreStoricoTempCassa & MsgErrdati, MsgBoxStyle.Information)
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0
         ContatoreStoricoTempCassa = 0

@@ -342,7 +342,7 @@ Partial Public Class RALRANOR
             NumericUpDown1.Value = 1
             TextBox1.Text = "Descrizione"
             TextBox2.Text = "AD"
-            ComboBox5.SelectedItem = CType(ComboBox4.SelectedText, String)
+            ComboBox5.SelectedItem = CType(ComboBox4.Text, String)
             CheckBox41.Checked = True
             InserisciRigaSingolo()
         End If

@@ -81,6 +81,7 @@ Partial Public Class RALRANOR
     Private Sub RiempiCancellazioni()
         ' Selezionabile stays 0 while the grid is being filled and is set back to 1 at the end.
         Selezionabile = 0
+        DataGridView6.Rows.Clear()
 
         Dim cmdTotali As OleDbCommand
         Dim i As Integer = 0
@@ -111,8 +112,8 @@ Partial Public Class RALRANOR
             Dim rdrTOT2 = cmdTotali2.ExecuteReader()
 
             ' Loops over the earlier Count(*) rather than testing Read(), so the count and this
-            ' reader must see the same rows. Each new row is reached as Rows(rw), which is only
-            ' the row just added if the grid started empty; CheckBox35 clears it before filling.
+            ' reader must see the same rows. Each new row is reached as Rows(rw), the row just
+            ' added, because the grid is cleared above.
             For rw As Integer = 0 To rowTot - 1
 
                 rdrTOT2.Read()
@@ -289,44 +290,44 @@ Partial Public Class RALRANOR
 
     End Sub
 
-    Private Sub TextBox32_Leave(sender As Object, e As EventArgs)
+    Private Sub TextBox32_Leave(sender As Object, e As EventArgs) Handles TextBox32.Leave
         ' Only trailing spaces are removed; leading ones are kept.
         TextBox32.Text = TextBox32.Text.TrimEnd(" "c)
     End Sub
 
-    Private Sub TextBox32_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox32_TextChanged(sender As Object, e As EventArgs) Handles TextBox32.TextChanged
 
     End Sub
 
-    Private Sub TextBox31_Leave(sender As Object, e As EventArgs)
+    Private Sub TextBox31_Leave(sender As Object, e As EventArgs) Handles TextBox31.Leave
         TextBox31.Text = TextBox31.Text.TrimEnd(" "c)
     End Sub
 
-    Private Sub TextBox31_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox31_TextChanged(sender As Object, e As EventArgs) Handles TextBox31.TextChanged
 
     End Sub
 
-    Private Sub TextBox30_Leave(sender As Object, e As EventArgs)
+    Private Sub TextBox30_Leave(sender As Object, e As EventArgs) Handles TextBox30.Leave
         TextBox30.Text = TextBox30.Text.TrimEnd(" "c)
     End Sub
 
-    Private Sub TextBox30_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox30_TextChanged(sender As Object, e As EventArgs) Handles TextBox30.TextChanged
 
     End Sub
 
-    Private Sub TextBox26_Leave(sender As Object, e As EventArgs)
+    Private Sub TextBox26_Leave(sender As Object, e As EventArgs) Handles TextBox26.Leave
         TextBox26.Text = TextBox26.Text.TrimEnd(" "c)
     End Sub
 
-    Private Sub TextBox26_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox26_TextChanged(sender As Object, e As EventArgs) Handles TextBox26.TextChanged
 
     End Sub
 
-    Private Sub TextBox24_Leave(sender As Object, e As EventArgs)
+    Private Sub TextBox24_Leave(sender As Object, e As EventArgs) Handles TextBox24.Leave
         TextBox24.Text = TextBox24.Text.TrimEnd(" "c)
     End Sub
 
-    Private Sub TextBox24_TextChanged(sender As Object, e As EventArgs)
+    Private Sub TextBox24_TextChanged(sender As Object, e As EventArgs) Handles TextBox24.TextChanged
 
     End Sub
 

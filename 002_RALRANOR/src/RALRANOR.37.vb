@@ -25,7 +25,7 @@ Partial Public Class RALRANOR
     Private Sub RiempiComboCasseSingoloInvio()
         ComboBox5.Items.Clear()
         ComboBox5.Items.Add("XML Multiplo")
-        ComboBox5.Items.Add("Fatture XLZ")
+        ComboBox5.Items.Add("Fatture XLS")
         ComboBox5.Items.Add("Scontrini XLS")
         ComboBox5.Items.Add("Big 3 Touch")
         ComboBox5.Items.Add("Big 2 Touch")
@@ -64,6 +64,7 @@ Partial Public Class RALRANOR
         ComboBox5.Items.Add("System Connection Elegance Plus 8V")
         ComboBox5.Items.Add("RCH Globe")
         ComboBox5.Items.Add("RCH Print F")
+        ComboBox5.Items.Add("RCH Asso")
         ComboBox5.Items.Add("KUBE F")
         ComboBox5.Items.Add("Spot MCT")
         ComboBox5.Items.Add("RCH Touch Me")
@@ -99,7 +100,7 @@ Partial Public Class RALRANOR
 
             Case "XML Multiplo"
                 RadioButton26.Checked = True
-            Case "Fatture XLZ"
+            Case "Fatture XLS"
                 RadioButton27.Checked = True
             Case "Scontrini XLS"
                 RadioButton33.Checked = True
@@ -185,7 +186,7 @@ Partial Public Class RALRANOR
                 RadioButton83.Checked = True
             Case "Custom Big Plus"
                 RadioButton84.Checked = True
-            Case "RCH ASSO"
+            Case "RCH Asso"
                 RadioButton85.Checked = True
             Case "Ditron Ideal"
                 RadioButton86.Checked = True
@@ -197,6 +198,20 @@ Partial Public Class RALRANOR
                 RadioButton89.Checked = True
             Case "CK SCAH MAXI"
                 RadioButton90.Checked = True
+            Case "Micrelec EDOPlus"
+                RadioButton91.Checked = True
+            Case "Olivetti Form 200 Plus"
+                RadioButton93.Checked = True
+            Case "DTR DCASH RT PLUS"
+                RadioButton94.Checked = True
+            Case "Ital Retail Nice"
+                RadioButton95.Checked = True
+            Case "Ditron IT X"
+                RadioButton97.Checked = True
+            Case "RCH Print F"
+                RadioButton98.Checked = True
+            Case "Big 3 Touch"
+                RadioButton99.Checked = True
         End Select
         ' If the matching radio was already checked, or the text has no Case, PictureBox8 keeps
         ' its previous image and that image is copied.
@@ -361,7 +376,7 @@ Partial Public Class RALRANOR
         If SenzaCF > 0 Then
             Messaggio1 = vbCrLf & vbCrLf & "Scontrini privi di CF nel file " & SenzaCF
         End If
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da Spot MCT : " & ContatoreStoricoTempCassa & Messaggio1, MsgBoxStyle.Information)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da CK SCAH MAXI : " & ContatoreStoricoTempCassa & Messaggio1, MsgBoxStyle.Information)
 
         ' The counters are form-level and reported above, so they are zeroed here before the next
         ' import.

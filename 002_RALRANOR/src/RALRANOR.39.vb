@@ -463,7 +463,7 @@ Partial Public Class RALRANOR
             SVerifCF = vbNewLine + vbNewLine + "Scontrini privi di CF nel file " & NumeroCF
         End If
 
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Spot MCT : " & ContatoreStoricoTempCassa & "" & SVerifCF, vbInformation)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Ditron IT X : " & ContatoreStoricoTempCassa & "" & SVerifCF, vbInformation)
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0
         ContatoreStoricoTempCassa = 0
@@ -581,7 +581,7 @@ Partial Public Class RALRANOR
             SVerifCF = vbNewLine + vbNewLine + "Scontrini privi di CF nel file " & NumeroCF
         End If
 
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Spot MCT : " & ContatoreStoricoTempCassa & "" & SVerifCF, vbInformation)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Micrelec EDO Plus : " & ContatoreStoricoTempCassa & "" & SVerifCF, vbInformation)
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0
         ContatoreStoricoTempCassa = 0

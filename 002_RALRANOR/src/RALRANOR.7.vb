@@ -14,7 +14,6 @@ Imports System.IO.Compression
 Partial Public Class RALRANOR
     Inherits System.Windows.Forms.Form
 
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef Description As Integer, ByVal ReservedValue As Integer) As Boolean
 
     Private Sub SistemaTSRapido_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
@@ -142,7 +141,7 @@ Partial Public Class RALRANOR
         Me.TABInvioDaXMLCodER()
         Me.TABBigIITouch()
         Me.TABNettuna700()
-        Me.TABPazzaglia()
+        Me.TABIxvero()
         Me.TABDitronNesso()
         Me.TABDitronQuadra()
         Me.TABXMLMultiplo()

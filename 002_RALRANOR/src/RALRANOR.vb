@@ -564,16 +564,6 @@ Partial Public Class RALRANOR
 
 #Region "Var"
 
-    Dim Indirizzo As String
-    Dim Nciv As String
-    Dim CAP As String
-    Dim Comune As String
-    Dim Provincia As String
-    Dim Telefono As String
-    Dim RegMinSanITCA As String
-    Dim opzionale1 As String
-    Dim opzionale2 As String
-    Dim opzionale3 As String
     ''' <summary>
     ''' Starts at 0 and Connessione starts at False, so both read as "no connection" until something
     ''' assigns them.

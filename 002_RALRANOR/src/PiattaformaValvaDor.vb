@@ -1,0 +1,8 @@
+''' <summary>
+''' Finestra aperta come istanza predefinita da PictureBox121/122/123 (RALRANOR.39.vb). Il codice
+''' non mostra altro del suo contenuto.
+''' </summary>
+Public Class PiattaformaValvaDor
+    Inherits System.Windows.Forms.Form
+
+End Class
