@@ -58,6 +58,7 @@ Partial Public Class RALRANOR
         Else
             percorsofile = file1
         End If
+        file.Close()
 
         ControlloDataLetta = "NO"
         ContatoreCassaTotale = 0

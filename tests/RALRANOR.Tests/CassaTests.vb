@@ -135,12 +135,14 @@ Public Class CassaTests
     End Sub
 
     Public Sub CassaPredefinitaDopoIlRiavvio()
+        Dim prima = Sql("SELECT NomeCassa FROM OpzioniCassa")(0)(0)
         Dim f = NuovoForm()
         Campo(f, "RadioButton89").Checked = True
         Clicca(f, "Button31")
         f.Close()
         Attendi(200)
         Dim g = NuovoForm()
+        Sql("UPDATE OpzioniCassa SET NomeCassa=?", prima)
         Verifica(Campo(g, "RadioButton89").Checked AndAlso Campo(g, "TabCassa") = "StoricoTempSpotMCT", "Spot MCT ripristinata")
     End Sub
 End Class

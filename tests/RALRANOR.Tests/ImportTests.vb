@@ -2,7 +2,8 @@
 ''' Importazione dei file dei registratori di cassa (TabPage11): per ogni modello un file minimo nel
 ''' suo tracciato, scelto con Sfoglia (Button22, VerificaFile) e importato due volte con Button24 (la
 ''' seconda non aggiunge nulla); CERCA (Button25) elenca un solo documento, con codice fiscale, data,
-''' numero, dispositivo e totale giusti. I modelli sono raggruppati per forma del lettore.
+''' numero, dispositivo e totale giusti; un documento senza codice fiscale non entra (RCHcsv, RCHGlobe,
+''' Big3Touch). I modelli sono raggruppati per forma del lettore.
 ''' </summary>
 Public Class ImportTests
     Private Const CF As String = "RSSMRA80A01H501U"
@@ -72,11 +73,6 @@ Public Class ImportTests
 
     ' Forma A: lettura riga per riga (intestazione EURO o DOCUMENTO COMMERCIALE, campi, inserimento).
 
-    Public Sub RCHcsv()
-        Importa("RadioButton15", ".csv", {"dataEmissione;dispositivo;numDocumento;cfCittadino;importo", _
-            "05/03/2025;1;42;" & CF & ";12.50"}, "42|1|12,50")
-    End Sub
-
     Public Sub NettunaJetTXT()
         Importa("RadioButton39", ".txt", {"MATR. 72IDB001234", _
             Space(18) & "EURO", _
@@ -127,6 +123,9 @@ Public Class ImportTests
 
     Public Sub RCHGlobe()
         Importa("RadioButton51", ".txt", {Space(28) & "EURO", _
+            "NR.0041  05/03/2025 10:20", _
+            "TOTALE lmn          5,00", _
+            Space(28) & "EURO", _
             "NR.0042  05/03/2025 10:30", _
             "C.F. " & CF, _
             "TOTALE lmn" & Space(10) & "12,50", _
@@ -231,6 +230,12 @@ Public Class ImportTests
 
     ' Forma B: righe di tabella (CSV con intestazione, esportazione a colonne Big Touch).
 
+    Public Sub RCHcsv()
+        Importa("RadioButton15", ".csv", {"dataEmissione;dispositivo;numDocumento;cfCittadino;importo", _
+            "05/03/2025;1;41;;5.00", _
+            "05/03/2025;1;42;" & CF & ";12.50"}, "42|1|12,50")
+    End Sub
+
     Public Sub MicrelecEDOPlus()
         Importa("RadioButton91", ".csv", {"NUMERO;DATA E ORA;TOTALE EURO;CODICE FISCALE CLIENTE", _
             "0042;05/03/2025 10:30;12,50;" & CF}, "42|1|12,50")
@@ -239,6 +244,8 @@ Public Class ImportTests
     Public Sub Big3Touch()
         Importa("RadioButton99", ".txt", {"Battuta|Numero dello scontrino fiscale|Numero della battuta|Data|Ora|Numero della chiusura", _
             Space(28) & "EURO|42|1|05/03/2025|10:30|7", _
+            "05/03/25 10:20 SF.0041|41|1|05/03/2025|10:20|7", _
+            "TOTALE EURO   5,00|41|2|05/03/2025|10:20|7", _
             "05/03/25 10:30 SF.0042|42|2|05/03/2025|10:30|7", _
             "COD.FISC.: " & CF & "|42|3|05/03/2025|10:30|7", _
             "TOTALE EURO   12,50|42|4|05/03/2025|10:30|7", _
