@@ -158,7 +158,7 @@ REM riempie DataGridView
         Dim NomeRiga As Integer
 
 
-        TextBox47.Text = ""
+        TextBox48.Text = ""
 
         Scontrino = vbCrLf
         REM RAGIONE SOCIALE

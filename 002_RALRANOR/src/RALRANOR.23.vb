@@ -335,6 +335,8 @@ Partial Public Class RALRANOR
 
         FolderBrowserDialog1.ShowDialog()
         Dim PercorsoEsportazione As String = FolderBrowserDialog1.SelectedPath
+        ' With no folder chosen (dialog cancelled) nothing is exported, instead of the drive root.
+        If System.IO.Directory.Exists(PercorsoEsportazione) = False Then Exit Sub
 
         Try
 

@@ -412,16 +412,18 @@ Partial Public Class RALRANOR
         ' A VB array declared with an upper bound has NumeroDocumentiSpesa + 1 elements.
         Dim nuovaconta(NumeroDocumentiSpesa) As String
 
-        ' The first eight lines (indexes 0 to 7) are the header that is repeated at the top of
-        ' every output file. A file with fewer than eight lines throws here.
-        For a2 = 0 To 7 Step 1
+        ' The lines before the first <documentoSpesa> are the header (with the proprietario) that
+        ' is repeated at the top of every output file; with the opzionale lines it is 11 lines.
+        Dim a2 As Integer = 0
+        Do While a2 < NuovoAnno.Length AndAlso Not NuovoAnno(a2).ToLower.Contains("<documentospesa>")
             InizioFile = InizioFile & NuovoAnno(a2) & vbNewLine
-        Next
+            a2 += 1
+        Loop
 
         'Inserisce tutte le righe da <documentoSpesa> fino a </documentoSpesa> all'interno di nuovaconta()
         Dim contatorecicli As Integer = 0
         Dim contatorexml, ciclo As Integer
-        contatorexml = 8
+        contatorexml = a2
         Do
             Try
 
@@ -520,7 +522,8 @@ Partial Public Class RALRANOR
             ' anyway.
             If ValidateXML(DataGridView7(2, DataGridView7.CurrentRow.Index).Value) = False And CheckBox40.Checked = False Then
                 MsgBox("File XML non valido!", MsgBoxStyle.Exclamation)
-                TextBox79.Text = ""
+                TextBox80.Text = ""
+                TextBox81.Text = ""
                 Exit Sub
             End If
 
@@ -547,7 +550,7 @@ Partial Public Class RALRANOR
             CheckBox37.Text = "Codice ASL " & RecuperoStringa(TextBox80.Text.ToUpper, "<CODICEASL>", "</CODICEASL>")
             If CodASL.ToUpper = RecuperoStringa(TextBox80.Text.ToUpper, "<CODICEASL>", "</CODICEASL>") Then
                 CheckBox37.Checked = True
-                CheckBox37.ForeColor = Color.Red
+                CheckBox37.ForeColor = Color.Blue
             Else
                 CheckBox37.Checked = False
                 CheckBox37.ForeColor = Color.Red
@@ -556,7 +559,7 @@ Partial Public Class RALRANOR
             CheckBox38.Text = "Codice SSA " & RecuperoStringa(TextBox80.Text.ToUpper, "<CODICESSA>", "</CODICESSA>")
             If CodSSA.ToUpper = RecuperoStringa(TextBox80.Text.ToUpper, "<CODICESSA>", "</CODICESSA>") Then
                 CheckBox38.Checked = True
-                CheckBox38.ForeColor = Color.Red
+                CheckBox38.ForeColor = Color.Blue
             Else
                 CheckBox38.Checked = False
                 CheckBox38.ForeColor = Color.Red
@@ -565,7 +568,7 @@ Partial Public Class RALRANOR
             CheckBox39.Text = "P.Iva " & RecuperoStringa(TextBox80.Text.ToUpper, "<PIVA>", "</PIVA>")
             If PivaP.ToUpper = RecuperoStringa(TextBox80.Text.ToUpper, "<PIVA>", "</PIVA>") Then
                 CheckBox39.Checked = True
-                CheckBox39.ForeColor = Color.Red
+                CheckBox39.ForeColor = Color.Blue
             Else
                 CheckBox39.Checked = False
                 CheckBox39.ForeColor = Color.Red

@@ -121,13 +121,14 @@ Partial Public Class RALRANOR
     Private Sub RiempiComboCasse()
         ComboBox4.Items.Clear()
         ComboBox4.Items.AddRange(New Object() {"RCH Touch Me", "Smarty EPM", "Big 2 Touch", "Nettuna 700", "Ditron Nesso", "Ditron Quadra", _
-            "XML Multiplo", "KUBE F", "Fatture XLS", "MCT Over Globe", "Ditron MI320EJ", "Ditron Progress", "Nettuna 300", "Scontrini XLS", _
+            "Xml Multiplo", "KUBE F", "Fatture XLS", "MCT Over Globe", "Ditron MI320EJ", "Ditron Progress", "Nettuna 300", "Scontrini XLS", _
             "Honda RCH", "WINCOR NIXDORF LINK", "Nettuna 250", "Nettuna 3000", "Chicago 3i", "Nettuna Jet", "Nettuna 600", "Nettuna 7000", _
             "Coris Tech zero5", "Nettuna 7000 Plus", "System Connection Elegance Plus 8V", "Ditron RS40EJ", "RCH Globe", "Micrelec M110", _
             "RCH TILL", "MIAMI ecr 3i", "MCT Over Touch", "Micrelec Mi310", "Texas 3i Retail", "Micrelec Hydra", "Ditron Progress EJ", _
             "Ditron FP600", "Ditron Graphics EJ", "Ditron MikroPOS EJ", "Custom MAX", "Honda RCH R", "Ditron RS400", "Ditron Touch", _
-            "Emotiq Nota", "Custom Big Plus", "RCH ASSO", "Ditron Ideal", "Ital Retail Touch", "Edit EPM", "Spot MCT", "CK SCAH MAXI", _
-            "Microlec EDOPlus", "Microlec Helios"})
+            "Emotiq Nota", "Custom Big Plus", "RCH Asso", "Ditron Ideal", "Ital Retail Touch", "Edit EPM", "Spot MCT", "CK SCAH MAXI", _
+            "Microlec EDOPlus", "Microlec Helios", "Olivetti Form 200 Plus", "DTR DCASH RT PLUS", "Ital Retail Nice", "Ditron IT X", _
+            "RCH Print F", "Big 3 Touch"})
     End Sub
 
     Private Function VaggAssist() As Integer

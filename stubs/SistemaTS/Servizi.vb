@@ -34,6 +34,7 @@ Public Module Servizi
 
         Dim utente = UtenteBasic(ctx.Request.Headers("Authorization"))
         If utente Is Nothing Then
+            Registra("  credenziali Basic non valide: 401")
             ctx.Response.AddHeader("WWW-Authenticate", "Basic realm=""SistemaTS""")
             Rispondi(ctx, 401, "text/plain", Encoding.ASCII.GetBytes("Credenziali non valide"))
             Return
