@@ -80,11 +80,9 @@ Partial Public Class RALRANOR
                         ' tax code and column 9 is the value collected. A matching line with fewer
                         ' than 10 fields throws, and the result becomes "Da Richiedere".
                         Dim elencoParole As String() = lineFromFile.Split(New Char() {";"c})
-                        ' The separator depends on CodER, not on whether anything has been
-                        ' collected yet. With CodER non-empty, every line read adds " - ",
-                        ' matching or not. For example, three lines where only the second matches
-                        ' with "E01" give " -  - E01 - ".
-                        If CodER = "" Then
+                        ' Every line read after the first collected code adds " - ", matching
+                        ' or not.
+                        If risultato = "" Then
                         Else
                             risultato = risultato & " - "
                         End If

@@ -34,6 +34,8 @@ Partial Public Class RALRANOR
             ' cancel with no folder ever chosen ends without a message, while a cancel after an
             ' earlier choice reuses that folder.
             If Directory.Exists(FolderBrowserDialog2.SelectedPath) = True Then
+                PDFpronti = 0
+                PDFnonpronti = 0
                 ' Each protocol is a blocking service call on the UI thread, which is why the user
                 ' is warned first. With the 90-second send timeout, 20 protocols that all time out
                 ' keep the form frozen for about 30 minutes.
@@ -43,8 +45,6 @@ Partial Public Class RALRANOR
                     ' throws once the bar is full.
                     ProgressBar7.Value += 1
                 Next
-                ' PDFpronti and PDFnonpronti are fields that this class never resets, so the
-                ' totals keep adding up across runs while the form is open.
                 MsgBox("Operazione completata! PDF pronti:" & PDFpronti & " - NON pronti:" & PDFnonpronti, MsgBoxStyle.Information)
             End If
         Else
@@ -137,9 +137,8 @@ Partial Public Class RALRANOR
 
         Dim EsitoPresentazione As String = "Da Richiedere"
 
-        ' With TextBox54 empty nothing is written, and rows keep whatever CodEsito they already
-        ' had.
-        If Not TextBox54.Text = "" Then
+        ' A row without a protocol is not requested, and keeps whatever CodEsito it already had.
+        If Not ProtocolloM = "" Then
             EsitoPresentazione = RecuperaDettaglioErroreCassa(ProtocolloM)
 
             If objConnection.State = ConnectionState.Closed Then

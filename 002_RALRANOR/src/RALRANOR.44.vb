@@ -2,7 +2,8 @@ Partial Public Class RALRANOR
     Inherits System.Windows.Forms.Form
 
     ' The model radio buttons that had no handler, written like their siblings. The check strings
-    ' of RadioButton60, 80 and 81 repeat the literals their parsers read.
+    ' are the markers of the layout each model's parser reads (RadioButton60, 80 and 81: the literals
+    ' of their existing parsers; the others: the parsers in RALRANOR.43/44, after their siblings).
     Private Sub RadioButton49_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles RadioButton49.CheckedChanged
         DataGridView6.Rows.Clear()
         If RadioButton49.Checked = True Then

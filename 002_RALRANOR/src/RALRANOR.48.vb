@@ -103,7 +103,8 @@ Partial Public Class RALRANOR
 
     ''' <summary>
     ''' Selecting a row fills the selection boxes (ID, status, protocol, outcome code) and the edit
-    ''' fields; in the cancellation view, also the cancellation XML of that row.
+    ''' fields, the XML of that row (the cancellation in the cancellation view, else the inserimento)
+    ''' and its receipt.
     ''' </summary>
     Private Sub DataGridView6_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles DataGridView6.CellClick
         ' CurrentRow is read below, so an empty grid or one being filled must not reach it.
@@ -115,7 +116,10 @@ Partial Public Class RALRANOR
             ImpostaSelezioneRiga()
             If CheckBox35.Checked = True Then
                 MostraXMLRCHperCancellazioneMultiplo(DataGridView6.CurrentRow.Index)
+            Else
+                MostraXMLRCHperInserimentoMultiplo(DataGridView6.CurrentRow.Index)
             End If
+            MostraScontrinoRCH(DataGridView6.CurrentRow.Index)
         End If
     End Sub
 

@@ -95,7 +95,7 @@ Namespace WsDettaglioErrori
 
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>
         Function WsDettaglioErrori_DettaglioErrori730_DettaglioErrori(ByVal request As DettaglioErroriRequest) As DettaglioErroriResponse Implements DettaglioErrori730.DettaglioErrori
-            Return MyBase.Channel.DettaglioErrori(request)
+            Return SenzaContesto(Function() MyBase.Channel.DettaglioErrori(request))
         End Function
     End Class
 End Namespace

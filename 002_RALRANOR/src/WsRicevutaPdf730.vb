@@ -95,7 +95,7 @@ Namespace WsRicevutaPdf730
 
         <System.ComponentModel.EditorBrowsableAttribute(System.ComponentModel.EditorBrowsableState.Advanced)>
         Function WsRicevutaPdf730_RicevutaPdf730_RicevutaPdf(ByVal request As RicevutaPdfRequest) As RicevutaPdfResponse Implements RicevutaPdf730.RicevutaPdf
-            Return MyBase.Channel.RicevutaPdf(request)
+            Return SenzaContesto(Function() MyBase.Channel.RicevutaPdf(request))
         End Function
 
         Public Function RicevutaPdf(ByVal datiInput As datiInput) As datiOutput

@@ -114,7 +114,24 @@ Namespace WsScontrino730
         End Sub
 
         Public Function inviaFileMtom(ByVal request As inviaFileMtomRequest) As inviaFileMtomResponse Implements InvioTelematicoSS730pMtom.inviaFileMtom
-            Return MyBase.Channel.inviaFileMtom(request)
+            Return SenzaContesto(Function() MyBase.Channel.inviaFileMtom(request))
         End Function
     End Class
 End Namespace
+
+''' <summary>
+''' Under Mono the WCF client, called on the WinForms thread, can post the completion of the HTTP
+''' request to that thread's SynchronizationContext while the thread waits for it: the call then
+''' hangs until its timeout (tested). The service clients make their calls without that context.
+''' </summary>
+Friend Module ChiamataServizio
+    Friend Function SenzaContesto(Of T)(chiamata As Func(Of T)) As T
+        Dim contesto As System.Threading.SynchronizationContext = System.Threading.SynchronizationContext.Current
+        System.Threading.SynchronizationContext.SetSynchronizationContext(Nothing)
+        Try
+            Return chiamata()
+        Finally
+            System.Threading.SynchronizationContext.SetSynchronizationContext(contesto)
+        End Try
+    End Function
+End Module

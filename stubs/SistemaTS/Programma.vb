@@ -83,9 +83,6 @@ Public Module Programma
 
     Public Sub Rispondi(ctx As HttpListenerContext, stato As Integer, tipo As String, contenuto As Byte())
         ctx.Response.StatusCode = stato
-        ' Connection: close. Mono's WCF client, called on a WinForms thread, waits forever for a reply
-        ' that comes on a connection it reuses (tested): every request gets its own connection.
-        ctx.Response.KeepAlive = False
         ctx.Response.ContentType = tipo
         ctx.Response.ContentLength64 = contenuto.Length
         ctx.Response.OutputStream.Write(contenuto, 0, contenuto.Length)
