@@ -83,6 +83,8 @@ Public Module Programma
 
     Public Sub Rispondi(ctx As HttpListenerContext, stato As Integer, tipo As String, contenuto As Byte())
         ctx.Response.StatusCode = stato
+        ' Connection: close: ogni richiesta ha la sua connessione.
+        ctx.Response.KeepAlive = False
         ctx.Response.ContentType = tipo
         ctx.Response.ContentLength64 = contenuto.Length
         ctx.Response.OutputStream.Write(contenuto, 0, contenuto.Length)

@@ -21,12 +21,12 @@ Public Class InoltroTests
 
     ''' <summary>Il form sulla cassa Nettuna 3000 con i documenti indicati (numero, codice fiscale), da inoltrare.</summary>
     Private Function Prepara(ParamArray documenti()() As String) As Object
+        Dim f = NuovoForm()
         Sql("DELETE FROM StoricoTempNettuna3000")
         Sql("DELETE FROM CANCELLAZIONE WHERE Cassa='StoricoTempNettuna3000'")
         For Each d In documenti
             Sql("INSERT INTO StoricoTempNettuna3000 (CodiceFiscale, NumeroDocumento, NumeroDispositivo, DataEmissione, TotaleLMN, Inviato, DataOperazione, Protocollo, CodEsito) VALUES (?,?,'001',?,12.5,0,'01/01/1900','','')", d(1), d(0), New Date(2026, 3, 5))
         Next
-        Dim f = NuovoForm()
         Proprietario(f)
         Campo(f, "RadioButton37").Checked = True
         Campo(f, "RadioButton14").Checked = True

@@ -70,7 +70,7 @@ Public Class InvioXmlTests
     Public Sub XmlNonValidoRifiutato()
         Dim f = Prepara()
         Dim percorso = ScriviDocumento(f, "605")
-        File.WriteAllText(percorso, File.ReadAllText(percorso).Replace("<importo>12.50</importo>", "<importo>12,50</importo>"))
+        File.WriteAllText(percorso, File.ReadAllText(percorso).Replace("<importo>12.50</importo>", "<prezzo>12.50</prezzo>"))
         Campo(f, "TextBox79").Text = Cartella()
         Chiama(f, "RiempiElencoFileXML")
         Dim griglia As DataGridView = Campo(f, "DataGridView7")
@@ -79,7 +79,7 @@ Public Class InvioXmlTests
         Verifica(Messaggi.SequenceEqual({"File XML non valido!"}) AndAlso Campo(f, "TextBox80").Text = "" AndAlso Campo(f, "TextBox79").Text = Cartella(), "rifiutato, cartella tenuta")
         Campo(f, "CheckBox40").Checked = True
         Chiama(f, "DataGridView7_CellClick", griglia, New DataGridViewCellEventArgs(1, 0))
-        Verifica(Campo(f, "TextBox80").Text.Contains("<importo>12,50</importo>") AndAlso Campo(f, "CheckBox39").ForeColor = Drawing.Color.Blue, "mostrato con CheckBox40, P.Iva uguale in blu")
+        Verifica(Campo(f, "TextBox80").Text.Contains("<prezzo>12.50</prezzo>") AndAlso Campo(f, "CheckBox39").ForeColor = Drawing.Color.Blue, "mostrato con CheckBox40, P.Iva uguale in blu")
         Messaggi.Clear()
         Clicca(f, "Button61")
         Verifica(Messaggi.Count = 1 AndAlso Messaggi(0).StartsWith("File XML non valido!") AndAlso Sql("SELECT ID FROM InvioDaXML").Count = 0, "invio rifiutato: " & String.Join(" | ", Messaggi))
