@@ -54,7 +54,7 @@ Public Class UtilityTests
 
     ''' <summary>
     ''' Opzioni di Stampa (Button54, chiusa con Annulla) prende la stampante predefinita; i due
-    ''' modelli di Button53 e il modulo di Button55, stampati dall'anteprima, diventano tre PDF.
+    ''' modelli di Button53 e il modulo di Button55, stampati dal pulsante dell'anteprima, diventano tre PDF.
     ''' </summary>
     Public Sub StampaModuli()
         Dim f = Prepara()
@@ -62,10 +62,10 @@ Public Class UtilityTests
         Dim prima = If(Directory.Exists(pdf), Directory.GetFiles(pdf, "*.pdf").Length, 0)
         Clicca(f, "Button54")
         Verifica(Campo(f, "TextBox76").Text = "PDF", "stampante scelta: " & Campo(f, "TextBox76").Text)
-        Stampa(f, "Button53")
+        Clicca(f, "Button53")
         Campo(f, "RadioButton56").Checked = True
-        Stampa(f, "Button53")
-        Stampa(f, "Button55")
+        Clicca(f, "Button53")
+        Clicca(f, "Button55")
         AttendiChe(Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf, "*.pdf").Length >= prima + 3, "tre PDF in " & pdf)
     End Sub
 
@@ -96,20 +96,11 @@ Public Class UtilityTests
         Return Path.Combine(Path.GetTempPath(), "utility16")
     End Function
 
-    ' Il pulsante mostra l'anteprima (chiusa dal timer), poi si stampa il documento mostrato, come fa
-    ' il pulsante Stampa dell'anteprima in .NET: in Mono quel pulsante scrive solo "do print here",
-    ' e l'anteprima lascia nel documento il suo PrintController.
-    Private Sub Stampa(f As Object, pulsante As String)
-        Clicca(f, pulsante)
-        Dim documento = CType(Campo(f, "PrintPreviewDialog1"), PrintPreviewDialog).Document
-        documento.PrintController = New Drawing.Printing.StandardPrintController()
-        documento.Print()
-    End Sub
-
-    ' Chiude con Annulla le finestre di scelta e l'anteprima di stampa.
+    ' Chiude con Annulla le finestre di scelta e stampa dall'anteprima.
     Private Shared Sub Chiusore_Tick(sender As Object, e As EventArgs) Handles Chiusore.Tick
         For Each d In Application.OpenForms.Cast(Of Form)().ToList()
-            If d.GetType().Name = "DialogForm" OrElse TypeOf d Is PrintPreviewDialog Then d.DialogResult = DialogResult.Cancel
+            If d.GetType().Name = "DialogForm" Then d.DialogResult = DialogResult.Cancel
+            If d.GetType().Name = "PrintPreviewDialog" Then CType(d.Controls("Stampa"), Button).PerformClick()
         Next
     End Sub
 End Class
