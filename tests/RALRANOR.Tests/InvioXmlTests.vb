@@ -127,8 +127,8 @@ Public Class InvioXmlTests
 
     Private Shared Sub Chiusore_Tick(sender As Object, e As EventArgs) Handles Chiusore.Tick
         For Each finestra As Form In Application.OpenForms.Cast(Of Form)().ToList()
-            Dim nome = finestra.GetType().FullName
-            If nome.Contains("Dialog") AndAlso Not nome.Contains("MessageBox") Then finestra.DialogResult = DialogResult.Cancel
+            Dim nome = finestra.GetType().Name
+            If nome = "DialogForm" Then finestra.DialogResult = DialogResult.Cancel
         Next
     End Sub
 End Class
