@@ -6,10 +6,10 @@
 ''' Big3Touch). I modelli sono raggruppati per forma del lettore.
 ''' </summary>
 Public Class ImportTests
-    Private Const CF As String = "RSSMRA80A01H501U"
+    Protected Const CF As String = "RSSMRA80A01H501U"
 
     ''' <summary>Sfoglia (Button22) sul file indicato; la finestra di scelta viene chiusa subito e lascia il percorso.</summary>
-    Private Sub Scegli(f As Object, percorso As String)
+    Protected Sub Scegli(f As Object, percorso As String)
         Dim dialoghi As New Timer With {.Interval = 50}
         AddHandler dialoghi.Tick, Sub()
                                       For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
@@ -25,7 +25,7 @@ Public Class ImportTests
         End Try
     End Sub
 
-    Private Function Scrivi(estensione As String, righe() As String, Optional utf16 As Boolean = False) As String
+    Protected Function Scrivi(estensione As String, righe() As String, Optional utf16 As Boolean = False) As String
         Dim percorso = Path.Combine(Path.GetTempPath(), "cassa" & estensione)
         Dim testo = String.Join(vbCrLf, righe) & vbCrLf
         File.WriteAllBytes(percorso, If(utf16, Text.Encoding.Unicode.GetBytes(testo), Text.Encoding.UTF8.GetBytes(testo)))
@@ -36,7 +36,7 @@ Public Class ImportTests
     ''' Sceglie il modello, svuota la sua tabella, sceglie il file e lo importa due volte; poi CERCA.
     ''' atteso: "numero|dispositivo|totale" del documento del 05/03/2025 con codice fiscale CF.
     ''' </summary>
-    Private Sub Importa(rb As String, estensione As String, righe() As String, atteso As String, Optional utf16 As Boolean = False)
+    Protected Sub Importa(rb As String, estensione As String, righe() As String, atteso As String, Optional utf16 As Boolean = False)
         Dim f = NuovoForm()
         Campo(f, rb).Checked = True
         Sql("DELETE FROM " & Campo(f, "TabCassa"))
