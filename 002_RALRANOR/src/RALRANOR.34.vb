@@ -535,7 +535,8 @@ Partial Public Class RALRANOR
                 End If
 
                 If rigaR.Contains("SCONTRINO FISCALE N. ") Then
-                    scontrinoNum = rigaR.Substring(20, 4).Replace(" ", "")
+                    ' "SCONTRINO FISCALE N. " is 21 characters long; the four that follow it are the number.
+                    scontrinoNum = rigaR.Substring(21, 4).Replace(" ", "")
 
                 End If
 
