@@ -101,7 +101,7 @@ Partial Public Class RALRANOR
             Dim elements() As String = Line.Split(";")
             If elements.Count > 6 AndAlso (IsNumeric(elements(1)) = True And IsNumeric(elements(0)) = True And IsNumeric(elements(6)) = True) Then
                 Dispositivo = elements(0).ToString.Substring((elements(0).Length) - 3, 3)
-                Prezzo = elements(1)
+                Prezzo = elements(1).Replace(".", ",")
                 Fiscale = elements(3)
                 Data = CDate(elements(4))
                 Ora = CDate(elements(5))

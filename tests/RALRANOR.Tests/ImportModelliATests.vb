@@ -1,7 +1,8 @@
 ''' <summary>
 ''' Importazione (TabPage11) dei modelli di Panel23 da RadioButton15 a RadioButton44 non coperti da
 ''' ImportTests: un file minimo nel tracciato del lettore già esistente, per lo stesso percorso
-''' (Sfoglia, Importa due volte, CERCA). I modelli Nettuna con due tracciati importano l'uno e l'altro.
+''' (Sfoglia, Importa due volte, CERCA). I modelli con due tracciati importano anche l'altro (per RCH Touch Me e
+''' Nettuna Jet quello che ImportTests non prova).
 ''' </summary>
 Public Class ImportModelliATests
     Inherits ImportTests
@@ -20,6 +21,15 @@ Public Class ImportModelliATests
         "72000123;7.50;VISITA;" & CF & ";05/03/2025;10:30;42"}
 
     ' Forma A: lettura riga per riga.
+
+    Public Sub RCHTouchMeTxt()
+        Importa("RadioButton15", ".txt", {"OP# 01", _
+            Space(20) & "EURO", _
+            "NR.0042  05/03/2025 10:30", _
+            "C.F. " & CF, _
+            "TOTALE lmn          12,50", _
+            "*** RCH TOUCH   123 ***"}, "42|123|12,50")
+    End Sub
 
     Public Sub SmartyEPM()
         Importa("RadioButton16", ".txt", {Space(20) & "EURO", _
@@ -142,6 +152,10 @@ Public Class ImportModelliATests
     Public Sub Nettuna600()
         Importa("RadioButton40", ".txt", NettunaTxt, "42|111|12,50")
         Importa("RadioButton40", ".csv", NettunaCsv, "42|123|12,50")
+    End Sub
+
+    Public Sub NettunaJetCsv()
+        Importa("RadioButton39", ".csv", NettunaCsv, "42|123|12,50")
     End Sub
 
     Public Sub Nettuna7000()
