@@ -457,6 +457,7 @@ Partial Public Class RALRANOR
         Dim TESTO As String = ""
         Dim objreader2 As New System.IO.StreamReader(file1)
         TESTO = objreader2.ReadToEnd()
+        objreader2.Close()
 
         ' Tags become line breaks so the text on either side is read as separate lines.
         TESTO = TESTO.Replace("<nowiki>", vbCrLf).Replace("</nowiki>", vbCrLf)
