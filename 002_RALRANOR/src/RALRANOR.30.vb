@@ -157,6 +157,7 @@ Partial Public Class RALRANOR
             System.IO.File.AppendAllText(Application.StartupPath & "/FileTemporaneoHondaRCH.TXT", StringaTotaleFatta)
             filedaEstrarre = Application.StartupPath & "/FileTemporaneoHondaRCH.TXT"
         End If
+        objReader.Close()
 
 
         CopiadelFile = "NO"
