@@ -432,6 +432,7 @@ Partial Public Class RALRANOR
             ' For this register the count from the split file replaces the plain line count.
             imp = 0
             nug9 = reader3.ReadToEnd
+            reader3.Close()
             NumC = nug9.Length
             ' Pieces are 24 characters, but w also gains 1 from Next, so each piece starts 25
             ' characters after the previous one. Characters 0 to 23 are kept, then 25 to 48, and a
