@@ -143,9 +143,6 @@ Public Module Aiuto
             End Try
         Next
         Attendi(100)
-        ' I finalizzatori girano ora, mentre il thread dell'interfaccia attende.
-        GC.Collect()
-        GC.WaitForPendingFinalizers()
         Risposte.Clear()
         Messaggi.Clear()
     End Sub
