@@ -547,7 +547,7 @@ Partial Public Class RALRANOR
         End If
     End Sub
 
-    Private Sub CaricaFileMicrelecHydra(file1 As String)
+    Private Sub CaricaFileMicrelecHydra(file1 As String, Optional ByVal Modello As String = "Micrelec Hydra")
 
         Dim codfisc As String
         Dim contaprodotti As Integer = 0
@@ -679,7 +679,7 @@ Partial Public Class RALRANOR
         End If
         ' The counters are shown and then zeroed, so the next load's summary starts from zero.
         ContatoreCassaTotale = ProgressBar1.Maximum
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da Micrelec Hydra : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da " & Modello & " : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0
         ContatoreStoricoTempCassa = 0

@@ -303,7 +303,7 @@ Partial Public Class RALRANOR
     ''' machine collects one receipt at a time, starting from a line containing the padded EURO
     ''' marker, and inserts it once every field is known.
     ''' </summary>
-    Private Sub CaricaFileDaDitronProgressEJ(ByVal file1 As String)
+    Private Sub CaricaFileDaDitronProgressEJ(ByVal file1 As String, Optional ByVal Modello As String = "Progress")
         Dim contatore As Integer = 0
         Dim DataProgress As Date = Today
 
@@ -427,7 +427,7 @@ Partial Public Class RALRANOR
 
         ' The counters are reset right after the summary, so each import reports only its own
         ' totals. The box is modal, so Timer3 stops only after the user closes it.
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da Progress : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da " & Modello & " : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0
         ContatoreStoricoTempCassa = 0
@@ -609,7 +609,7 @@ Partial Public Class RALRANOR
     ''' Same as CaricaFileDaDitronFP600, except the station comes from the " DK " line and the
     ''' receipt number is the five characters after "SCONTR. FISCALE N. ".
     ''' </summary>
-    Private Sub CaricaFileDaDitronGraphicsEJ(ByVal file1 As String)
+    Private Sub CaricaFileDaDitronGraphicsEJ(ByVal file1 As String, Optional ByVal Modello As String = "Graphics EJ")
         Dim contatore As Integer = 0
         Dim DataProgress As Date = Today
 
@@ -709,7 +709,7 @@ Partial Public Class RALRANOR
 
         ContatoreCassaTotale = ProgressBar1.Maximum
 
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da Graphics EJ : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da " & Modello & " : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0
         ContatoreStoricoTempCassa = 0

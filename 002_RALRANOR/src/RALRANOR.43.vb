@@ -249,87 +249,11 @@ Partial Public Class RALRANOR
     ''' Ditron RS40EJ, electronic-journal TXT: 20 spaces + EURO opens a receipt; "TOTALE " total
     ''' (the character after the label dropped), date in the first 10 characters of a line with
     ''' ":" and "-", "SCONTR. FISCALE N. " number, tax code on the line after "C.F. / P.IVA DEL
-    ''' CLIENTE"; the device is the last 3 characters of the first " DK " line. Follows
-    ''' CaricaFileDaDitronProgressEJ.
+    ''' CLIENTE"; the device is the last 3 characters of the first " DK " line. Read by
+    ''' CaricaFileDaDitronProgressEJ, with this model's name in the summary.
     ''' </summary>
     Private Sub CaricaFileDaDitronRS40EJ(ByVal file1 As String)
-        Dim contatore As Integer = 0
-        Dim DataProgress As Date = Today
-        Dim leggireg As String = "NO"
-        Dim codicecliente As String = ""
-        Dim scontrinoNum As String = ""
-        Dim ImportoProgress As String = ""
-        Dim readerrawdatafiledeb As New System.IO.StreamReader(file1)
-        Dim rigaR As String = ""
-        Dim numerostazionechiamatadebito As String = ""
-
-        Dim fileReader33 As New System.IO.StreamReader(file1)
-        Dim rigaa As String = ""
-        Do
-            rigaa = fileReader33.ReadLine
-            If rigaa IsNot Nothing AndAlso rigaa.Contains(" DK ") Then
-                numerostazionechiamatadebito = rigaa.Replace("DK", "").Replace(" ", "")
-                numerostazionechiamatadebito = numerostazionechiamatadebito.Substring(numerostazionechiamatadebito.Length - 3, 3)
-                Exit Do
-            End If
-        Loop Until rigaa Is Nothing
-        fileReader33.Close()
-
-        Do
-            rigaR = readerrawdatafiledeb.ReadLine
-            If rigaR Is Nothing Then Exit Do
-            contatore = contatore + 1
-            If leggireg = "SI" Then
-                If rigaR.Contains("                    EURO") Then
-                    codicecliente = ""
-                    scontrinoNum = ""
-                    ImportoProgress = ""
-                    dataletta = 0
-                End If
-                If rigaR.Contains("TOTALE ") And Not rigaR.Contains("CASSA ") Then
-                    ImportoProgress = rigaR.Remove(7, 1).Replace("TOTALE ", "").Replace(" ", "")
-                End If
-                If rigaR.Contains(":") And rigaR.Contains("-") And Not rigaR.Contains("SIGILLO") And Not rigaR.Contains("DATA") Then
-                    Try
-                        DataProgress = CDate(rigaR.Substring(0, 10))
-                        dataletta = 1
-                    Catch ex As Exception
-                        dataletta = 0
-                    End Try
-                End If
-                If rigaR.Contains("SCONTR. FISCALE N. ") Then
-                    scontrinoNum = rigaR.Substring(19, 4).Replace(" ", "")
-                End If
-                If rigaR.Contains("C.F. / P.IVA DEL CLIENTE") Then
-                    rigaR = readerrawdatafiledeb.ReadLine
-                    codicecliente = rigaR.Replace("*", "").Replace(" ", "")
-                End If
-                If Not scontrinoNum = "" And Not codicecliente = "" And Not numerostazionechiamatadebito = "" And Not ImportoProgress = "" And dataletta = 1 Then
-                    InserisciScontrinodaFile(codicecliente.ToUpper, scontrinoNum, numerostazionechiamatadebito, ImportoProgress, DataProgress)
-                    codicecliente = ""
-                    scontrinoNum = ""
-                    ImportoProgress = ""
-                    leggireg = "NO"
-                    dataletta = 0
-                End If
-            Else
-                If rigaR.Contains("                    EURO") Then
-                    leggireg = "SI"
-                End If
-            End If
-        Loop Until rigaR Is Nothing
-        readerrawdatafiledeb.Close()
-        If objConnection.State = ConnectionState.Open Then
-            objConnection.Close()
-        End If
-
-        ContatoreCassaTotale = ProgressBar1.Maximum
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da Ditron RS40EJ : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
-        ContatoreInseriti = 0
-        ContatoreStoricoListaVendite = 0
-        ContatoreStoricoTempCassa = 0
-        ContatoreCassaTotale = 0
-        Timer3.Stop()
+        CaricaFileDaDitronProgressEJ(file1, "Ditron RS40EJ")
     End Sub
 
     ''' <summary>
@@ -476,98 +400,18 @@ Partial Public Class RALRANOR
     ''' Micrelec M110, TXT journal in the Hydra layout: 43 spaces + EURO opens a receipt; "TOTALE "
     ''' last token, date in the first 10 characters of a line with ":" and "/", "SCONTRINO
     ''' FISCALE" number at columns 22-27, "C.F.: "; the device is the last 3 characters of the first
-    ''' "##  TN " line. Follows CaricaFileMicrelecHydra.
+    ''' "##  TN " line. Read by CaricaFileMicrelecHydra, with this model's name in the summary.
     ''' </summary>
     Private Sub CaricaFileDaMicrelecM110(ByVal file1 As String)
-        CaricaFileMicrelecHydraComeModello(file1, "Micrelec M110")
+        CaricaFileMicrelecHydra(file1, "Micrelec M110")
     End Sub
 
     ''' <summary>
-    ''' Micrelec Mi310, TXT journal in the Hydra layout (see CaricaFileDaMicrelecM110). Follows
-    ''' CaricaFileMicrelecHydra.
+    ''' Micrelec Mi310, TXT journal in the Hydra layout (see CaricaFileDaMicrelecM110). Read
+    ''' by CaricaFileMicrelecHydra, with this model's name in the summary.
     ''' </summary>
     Private Sub CaricaFileDaMicrelecMi310(ByVal file1 As String)
-        CaricaFileMicrelecHydraComeModello(file1, "Micrelec Mi310")
-    End Sub
-
-    ''' <summary>
-    ''' The Hydra-layout reader shared by Micrelec M110 and Mi310, the same steps as
-    ''' CaricaFileMicrelecHydra with the model's name in the summary.
-    ''' </summary>
-    Private Sub CaricaFileMicrelecHydraComeModello(ByVal file1 As String, ByVal Modello As String)
-        Dim codfisc As String = ""
-        Dim DataTesuo As Date = Date.Today
-        Dim ritornoacapo As String = "NO"
-        Dim numscontr As String = ""
-        Dim numtermina As String = ""
-        Dim paymenttype As String = ""
-        Dim line As String = ""
-
-        Dim sr1 As New System.IO.StreamReader(file1)
-        Do
-            line = sr1.ReadLine()
-            If Not line Is Nothing AndAlso line.Contains("##  TN ") Then
-                numtermina = line.Replace("##  TN ", "").Replace(" ", "")
-                numtermina = numtermina.Substring(numtermina.Length - 3, 3)
-                Exit Do
-            End If
-        Loop Until line Is Nothing
-        sr1.Close()
-
-        Dim sr As New System.IO.StreamReader(file1)
-        Do
-            line = sr.ReadLine()
-            If Not line Is Nothing Then
-                If ritornoacapo = "SI" Then
-                    If line.Contains("                                           EURO") Then
-                        codfisc = ""
-                        numscontr = ""
-                        paymenttype = ""
-                        dataletta = 0
-                    End If
-                    If line.Contains("TOTALE ") And Not line.Contains("CASSA ") Then
-                        paymenttype = line.Substring(line.LastIndexOf(" "), line.Length - line.LastIndexOf(" ")).Replace(" ", "")
-                    End If
-                    If line.Contains(":") And line.Contains("/") And Not line.Contains("AZZERAM") And Not line.Contains("SIGILLO") And Not line.Contains("INIZ.") And Not line.Contains("DATA") Then
-                        Try
-                            DataTesuo = CDate(line.Substring(0, 10))
-                            dataletta = 1
-                        Catch ex As Exception
-                            dataletta = 0
-                        End Try
-                    End If
-                    If line.Contains("SCONTRINO FISCALE") Then
-                        numscontr = line.Substring(22, 6)
-                    End If
-                    If line.Contains("C.F.: ") Then
-                        codfisc = line.Replace("C.F.: ", "").Replace(" ", "")
-                    End If
-                    If numscontr <> "" And codfisc <> "" And numtermina <> "" And paymenttype <> "" And dataletta = 1 Then
-                        InserisciScontrinodaFile(codfisc.ToUpper, numscontr, numtermina, paymenttype, DataTesuo)
-                        codfisc = ""
-                        numscontr = ""
-                        paymenttype = ""
-                        ritornoacapo = "NO"
-                        dataletta = 0
-                    End If
-                Else
-                    If line.Contains("                                           EURO") Then
-                        ritornoacapo = "SI"
-                    End If
-                End If
-            End If
-        Loop Until line Is Nothing
-        sr.Close()
-        If objConnection.State = ConnectionState.Open Then
-            objConnection.Close()
-        End If
-        ContatoreCassaTotale = ProgressBar1.Maximum
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da " & Modello & " : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
-        ContatoreInseriti = 0
-        ContatoreStoricoListaVendite = 0
-        ContatoreStoricoTempCassa = 0
-        ContatoreCassaTotale = 0
-        Timer3.Stop()
+        CaricaFileMicrelecHydra(file1, "Micrelec Mi310")
     End Sub
 
     ''' <summary>

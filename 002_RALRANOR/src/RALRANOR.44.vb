@@ -275,84 +275,11 @@ Partial Public Class RALRANOR
     ''' opens a receipt; "TOTALE " total (the character after the label dropped), date in the first
     ''' 10 non-space characters of a line with ":" and "-", "SCONTR. FISCALE N. " number (5
     ''' characters), tax code on the line after "C.F. / P.IVA DEL CLIENTE"; the device is the last 3
-    ''' characters of the first " DK " line. Follows CaricaFileDaDitronGraphicsEJ.
+    ''' characters of the first " DK " line. Read by CaricaFileDaDitronGraphicsEJ, with this model's
+    ''' name in the summary.
     ''' </summary>
     Private Sub CaricaFileDaDitronMikroPOSEJ(ByVal file1 As String)
-        Dim DataProgress As Date = Today
-        Dim leggireg As String = "NO"
-        Dim codicecliente As String = ""
-        Dim scontrinoNum As String = ""
-        Dim ImportoProgress As String = ""
-        Dim readerrawdatafiledeb As New System.IO.StreamReader(file1)
-        Dim rigaR As String = ""
-        Dim numerostazionechiamatadebito As String = ""
-
-        Dim fileReader33 As New System.IO.StreamReader(file1)
-        Dim rigaa As String = ""
-        Do
-            rigaa = fileReader33.ReadLine
-            If rigaa IsNot Nothing AndAlso rigaa.Contains(" DK ") Then
-                numerostazionechiamatadebito = rigaa.Replace("DK", "").Replace(" ", "")
-                numerostazionechiamatadebito = numerostazionechiamatadebito.Substring(numerostazionechiamatadebito.Length - 3, 3)
-                Exit Do
-            End If
-        Loop Until rigaa Is Nothing
-        fileReader33.Close()
-
-        Do
-            rigaR = readerrawdatafiledeb.ReadLine
-            If rigaR Is Nothing Then Exit Do
-            If leggireg = "SI" Then
-                If rigaR.Contains("  EURO") Then
-                    codicecliente = ""
-                    scontrinoNum = ""
-                    ImportoProgress = ""
-                    dataletta = 0
-                End If
-                If rigaR.Contains("TOTALE ") And Not rigaR.Contains("CASSA ") Then
-                    ImportoProgress = rigaR.Remove(7, 1).Replace("TOTALE ", "").Replace(" ", "")
-                End If
-                If rigaR.Contains(":") And rigaR.Contains("-") And Not rigaR.Contains("SIGILLO") And Not rigaR.Contains("DATA") Then
-                    Try
-                        DataProgress = CDate(rigaR.Replace(" ", "").Substring(0, 10))
-                        dataletta = 1
-                    Catch ex As Exception
-                        dataletta = 0
-                    End Try
-                End If
-                If rigaR.Contains("SCONTR. FISCALE N. ") Then
-                    scontrinoNum = rigaR.Substring(19, 5).Replace(" ", "")
-                End If
-                If rigaR.Contains("C.F. / P.IVA DEL CLIENTE") Then
-                    rigaR = readerrawdatafiledeb.ReadLine
-                    codicecliente = rigaR.Replace("*", "").Replace(" ", "")
-                End If
-                If Not scontrinoNum = "" And Not codicecliente = "" And Not numerostazionechiamatadebito = "" And Not ImportoProgress = "" And dataletta = 1 Then
-                    InserisciScontrinodaFile(codicecliente.ToUpper, scontrinoNum, numerostazionechiamatadebito, ImportoProgress, DataProgress)
-                    codicecliente = ""
-                    scontrinoNum = ""
-                    ImportoProgress = ""
-                    leggireg = "NO"
-                    dataletta = 0
-                End If
-            Else
-                If rigaR.Contains("  EURO") Then
-                    leggireg = "SI"
-                End If
-            End If
-        Loop Until rigaR Is Nothing
-        readerrawdatafiledeb.Close()
-        If objConnection.State = ConnectionState.Open Then
-            objConnection.Close()
-        End If
-
-        ContatoreCassaTotale = ProgressBar1.Maximum
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbCrLf & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbCrLf & "Totale Scontrini Già Inseriti da MikroPOS EJ : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
-        ContatoreInseriti = 0
-        ContatoreStoricoListaVendite = 0
-        ContatoreStoricoTempCassa = 0
-        ContatoreCassaTotale = 0
-        Timer3.Stop()
+        CaricaFileDaDitronGraphicsEJ(file1, "MikroPOS EJ")
     End Sub
 
     ''' <summary>

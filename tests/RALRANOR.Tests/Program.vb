@@ -34,6 +34,8 @@ Module Program
             Next
         Next
         Console.WriteLine(passati & " passed, " & falliti & " failed")
-        Return If(falliti = 0, 0, 1)
+        ' Exit non aspetta i thread lasciati dai form (Mono a volte non termina da solo).
+        Environment.Exit(If(falliti = 0, 0, 1))
+        Return 0
     End Function
 End Module
