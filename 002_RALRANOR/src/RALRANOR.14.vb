@@ -116,6 +116,22 @@ Partial Public Class RALRANOR
             'eseguo l'INSERT
             Dim cmdDataAdapter2 As OleDbDataAdapter = comando2.ExecuteScalar
         End If
+
+        'una variazione memorizza le righe inviate, legate all'operazione appena inserita
+        If Operazione.Chars(0) = "V" Then
+            Dim comandoV As New OleDb.OleDbCommand("SELECT Max(ID) FROM SistemaTSGestione", objConnection)
+            Dim drV As OleDbDataReader = comandoV.ExecuteReader
+            drV.Read()
+            Dim IDOperazioneV As Integer = drV(0)
+            drV.Close()
+            For R As Integer = 0 To DataGridView2.RowCount - 1
+                Dim comando3 As New OleDb.OleDbCommand("INSERT INTO StoricoListaVenditeVariazione (IDLista,Descrizione,Quantita,Prezzo,DataLista,NumeroCassa,NumScontrino,CH,TesseraSanitaria,TipoSpesa,IDOperazione) VALUES (?,?,?,?,?,?,?,'S',?,?,?)", objConnection)
+                For Each valore In New Object() {NewIDL, DataGridView2(1, R).Value, CDbl(DataGridView2(2, R).Value), CDbl(DataGridView2(3, R).Value), DateTimePicker1.Value.Date, TextBox21.Text, TextBox23.Text, TextBox20.Text, DataGridView2(4, R).Value, IDOperazioneV}
+                    comando3.Parameters.AddWithValue("?", valore)
+                Next
+                comando3.ExecuteNonQuery()
+            Next
+        End If
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If

@@ -89,6 +89,23 @@ Partial Public Class RALRANOR
         Resetstart()
     End Sub
 
+    ''' <summary>
+    ''' Confirms the citizen's tax code as Button39 checks the owner's, then refreshes the previews.
+    ''' </summary>
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
+        If TextBox20.Text.Length = 16 AndAlso controlloCODFISC(TextBox20.Text) = True Then
+            MsgBox(TextBox20.Text & vbNewLine & vbNewLine & "Codice Fiscale Corretto.", 64)
+        Else
+            MsgBox(TextBox20.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", 48)
+        End If
+        Button10_Click(sender, e)
+    End Sub
+
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
+        VisualScontrinoInvio()
+        VisualXMLInvio()
+    End Sub
+
 #End Region
 
 End Class

@@ -58,6 +58,23 @@ Public Class SingoloTests
         Verifica(griglia.RowCount = 1 AndAlso Not Campo(f, "TextBox8").Text.Contains("<importo>3.00</importo>"), "riga tolta")
     End Sub
 
+    Public Sub AggiornaAnteprimaEConfermaCF()
+        Dim f = NuovoForm()
+        Compila(f, "505")
+        Dim xml As String = Campo(f, "TextBox8").Text
+        Campo(f, "TextBox20").Text = "RSSMRA80A01H501X"
+        Campo(f, "TextBox23").Text = "506"
+        Clicca(f, "Button10")
+        Verifica(Campo(f, "TextBox10").Text.Contains("C. F. RSSMRA80A01H501X"), "anteprima con il nuovo codice")
+        Verifica(Campo(f, "TextBox8").Text.Contains("<numDocumento>506</numDocumento>") AndAlso Campo(f, "TextBox8").Text <> xml.Replace(">505<", ">506<"), "XML con il nuovo codice")
+        Clicca(f, "Button6")
+        Campo(f, "TextBox20").Text = CF
+        Clicca(f, "Button6")
+        AttendiChe(Function() Messaggi.Count >= 2, "due messaggi")
+        Verifica(Messaggi(0).EndsWith("Codice Fiscale NON Corretto!") AndAlso Messaggi(1).EndsWith("Codice Fiscale Corretto."), String.Join(" | ", Messaggi))
+        Verifica(Campo(f, "TextBox10").Text.Contains("C. F. " & CF), "anteprima aggiornata dalla conferma")
+    End Sub
+
     Public Sub InviaEMemorizza()
         Sql("INSERT INTO StoricoListaVendite (IDLista, Descrizione, Quantita, Prezzo, DataLista, NumeroCassa, NumScontrino, CH, TesseraSanitaria, TipoSpesa, Cancellato) VALUES (9101, 'Occhiali', 2, 12.5, ?, '123', '502', 'S', ?, 'AD', 0)", New Date(2026, 3, 5), CF)
         Dim f = NuovoForm()
@@ -76,6 +93,33 @@ Public Class SingoloTests
         Clicca(f, "Button11")
         Dim elenco As DataGridView = Campo(f, "DataGridView1")
         Verifica(elenco.Rows.Cast(Of DataGridViewRow).Any(Function(r) r.Cells(7).Value & "" = "9101" AndAlso r.Cells(6).Value & "" = esito(1)), "riga in TabPage3")
+    End Sub
+
+    Public Sub InviaVariazioneEMostraRighe()
+        Sql("DELETE FROM StoricoListaVendite WHERE IDLista=9102")
+        Sql("DELETE FROM SistemaTSGestione WHERE IDDocumento=9102")
+        Sql("INSERT INTO StoricoListaVendite (IDLista, Descrizione, Quantita, Prezzo, DataLista, NumeroCassa, NumScontrino, CH, TesseraSanitaria, TipoSpesa, Cancellato) VALUES (9102, 'Occhiali', 2, 12.5, ?, '123', '507', 'S', ?, 'AD', 0)", New Date(2026, 3, 5), CF)
+        Dim f = NuovoForm()
+        Compila(f, "507")
+        Clicca(f, "Button3")
+        Compila(f, "507")
+        Dim griglia As DataGridView = Campo(f, "DataGridView2")
+        griglia(1, 1).Value = "Lenti"
+        Campo(f, "RadioButton2").Checked = True
+        Clicca(f, "Button3")
+        Verifica(Sql("SELECT TipoDiOperazione FROM SistemaTSGestione WHERE IDDocumento=9102").Count = 2, "due operazioni: " & String.Join(" | ", Messaggi))
+        Campo(f, "RadioButton9").Checked = True
+        Campo(f, "RadioButton6").Checked = True
+        Clicca(f, "Button11")
+        Dim elenco As DataGridView = Campo(f, "DataGridView1")
+        Dim righe = elenco.Rows.Cast(Of DataGridViewRow).Where(Function(r) r.Cells(7).Value & "" = "9102").ToList()
+        Verifica(String.Join(",", righe.Select(Function(r) r.Cells(4).Value & "").OrderBy(Function(o) o)) = "Inserimento,Variazione", "operazioni nell'elenco")
+        Dim variazione = righe.First(Function(r) r.Cells(4).Value & "" = "Variazione")
+        elenco.CurrentCell = variazione.Cells(1)
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(elenco, New Object() {New DataGridViewCellEventArgs(1, variazione.Index)})
+        Dim dettaglio As DataGridView = Campo(f, "DataGridView3")
+        Dim voci = dettaglio.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value).Trim() & " " & r.Cells(2).Value).ToList()
+        Verifica(String.Join(",", voci) = "Occhiali 2,Lenti 1", "righe variate: " & String.Join(",", voci))
     End Sub
 
     Public Sub InviaRimborso()
