@@ -57,7 +57,7 @@ Public Module Controlli
                 codice = "E05" : descrizione = "Dispositivo o numero del documento mancante"
             ElseIf Not DataValida(Testo(doc, "dataPagamento")) Then
                 codice = "E06" : descrizione = "Data di pagamento non valida o futura"
-            ElseIf Not {"I", "V", "R"}.Contains(flag) OrElse (flag = "R" AndAlso Testo(doc.Element("idRimborso")?.Element("numDocumentoFiscale"), "numDocumento") = "") Then
+            ElseIf Not {"I", "V", "R", "C"}.Contains(flag) OrElse (flag = "R" AndAlso Testo(doc.Element("idRimborso")?.Element("numDocumentoFiscale"), "numDocumento") = "") Then
                 codice = "E07" : descrizione = "Tipo di operazione non valido o dati del rimborso mancanti"
             ElseIf Not CodiceFiscaleValido(Servizi.Decifra(Testo(doc, "cfCittadino"))) Then
                 codice = "E08" : descrizione = "Codice fiscale del cittadino non decifrabile o non valido"

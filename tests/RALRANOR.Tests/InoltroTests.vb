@@ -115,6 +115,10 @@ Public Class InoltroTests
         Campo(f, "CheckBox35").Checked = True
         Clicca(f, "Button25")
         Verifica(Elenco(f, 3, 6, 8) = "3|CANCELLAZIONE|" & canc(0)(1), "elenco delle cancellazioni: " & Elenco(f, 3, 6, 8))
+        ' L'esito della cancellazione di un documento valido.
+        ClicRiga(f, "3")
+        Clicca(f, "Button30")
+        Verifica(Campo(f, "TextBox58").Text = "000", "esito della cancellazione: " & Campo(f, "TextBox58").Text)
     End Sub
 
     Public Sub EsitiDiUnaRigaEDiTutte()
