@@ -154,6 +154,19 @@ Partial Public Class RALRANOR
         RiempiDaXML()
     End Sub
 
+    ''' <summary>
+    ''' The PDF receipt of the send selected in the log, by Button17's request, which reads the
+    ''' protocol from TextBox39; TabPage3's protocol is put back afterwards.
+    ''' </summary>
+    Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click ' Ritira il PDF dell'operazione selezionata
+        If DataGridView4.RowCount > 0 Then
+            Dim ProtocolloTab3 As String = TextBox39.Text
+            TextBox39.Text = DataGridView4.Item(2, DataGridView4.CurrentRow.Index).Value & ""
+            Button17_Click(sender, e)
+            TextBox39.Text = ProtocolloTab3
+        End If
+    End Sub
+
 #End Region
 
 End Class

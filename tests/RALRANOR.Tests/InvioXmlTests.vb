@@ -66,6 +66,23 @@ Public Class InvioXmlTests
         Verifica(CStr(Sql("SELECT CodER FROM InvioDaXML WHERE Protocollo=?", protocollo).Single()(0)) = "000", "esito registrato")
     End Sub
 
+    ''' <summary>Un file inviato da TabPage9, scelto nell'elenco di TabPage10: Button21 ne scrive la ricevuta PDF.</summary>
+    Public Sub RitiraPdfDellInvioSelezionato()
+        Dim f = Prepara()
+        Campo(f, "OpenFileDialog1").FileName = ScriviDocumento(f, "606")
+        Clicca(f, "Button19")
+        Clicca(f, "Button20")
+        Dim protocollo = CStr(Sql("SELECT Protocollo FROM InvioDaXML").Single()(0))
+        Dim ricevuta = Path.Combine(Application.StartupPath, "SistemaTS", "Ric_" & protocollo & ".pdf")
+        Campo(f, "TextBox39").Text = "Errore"
+        Clicca(f, "Button28")
+        Dim griglia As DataGridView = Campo(f, "DataGridView4")
+        griglia.CurrentCell = griglia.Rows(0).Cells.Cast(Of DataGridViewCell)().First(Function(c) c.Visible)
+        Clicca(f, "Button21")
+        Verifica(File.Exists(ricevuta) AndAlso File.ReadAllText(ricevuta).Contains(protocollo), "ricevuta scritta: " & String.Join(" | ", Messaggi))
+        Verifica(Campo(f, "TextBox39").Text = "Errore", "protocollo di TabPage3 lasciato")
+    End Sub
+
     ''' <summary>Job 4: un XML non valido è rifiutato; con CheckBox40 è mostrato, ma non inviato (Button61).</summary>
     Public Sub XmlNonValidoRifiutato()
         Dim f = Prepara()
