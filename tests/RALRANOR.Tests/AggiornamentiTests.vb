@@ -40,4 +40,16 @@ Public Class AggiornamentiTests
         Clicca(f, "Button13")
         AttendiChe(Function() File.Exists(avvio), "programma di assistenza avviato")
     End Sub
+
+    ''' <summary>All'avvio (AssistenzaRemota) un numero di assistenza pubblicato più alto di quello del database.</summary>
+    Public Sub AvvioScaricaLAssistenzaNuova()
+        Dim programma = Path.Combine(Application.StartupPath, "TORVALIOAssistenza.exe")
+        NuovoForm()
+        Pulisci()
+        Sql("UPDATE TABNumeroAssistenza SET NumeroAssistenza=0 WHERE ID=0")
+        File.WriteAllText(programma, "vecchio")
+        NuovoForm()
+        AttendiChe(Function() File.ReadAllText(programma).StartsWith("MZ"), "programma di assistenza scaricato")
+        Verifica(CInt(Sql("SELECT NumeroAssistenza FROM TABNumeroAssistenza WHERE ID=0")(0)(0)) = 1, "numero di assistenza registrato")
+    End Sub
 End Class
