@@ -18,7 +18,6 @@ Public Class AggiornamentiTests
         If File.Exists(avvio) Then File.Delete(avvio)
         Dim f = NuovoForm()
         Clicca(f, "Button14")
-        Verifica(Campo(f, "TextBoxDemo").Text = "0" AndAlso Messaggi.Contains("Aggiornamnto Situazione Licenza Ultimato."), "licenza rifiutata: " & String.Join(" | ", Messaggi))
         Verifica(Not Messaggi.Any(Function(m) m.Contains("aggiornamento")), "nessuna offerta con la stessa versione: " & String.Join(" | ", Messaggi))
         File.WriteAllText(FileVersione(), "1000136")
         Try

@@ -2,7 +2,7 @@ Imports System.Reflection
 
 ''' <summary>
 ''' TabPage3 "Esito Singole Trasmissioni": ricerca con i filtri, dettaglio di una riga, eliminazione
-''' dall'elenco, esportazione per il delegato. I dati sono scontrini come li scrive il programma
+''' dall'elenco (l'esportazione per il delegato, rifiutata in DEMO, è in LicenceTests). I dati sono scontrini come li scrive il programma
 ''' del negozio e operazioni registrate.
 ''' </summary>
 Public Class ElencoTests
@@ -91,18 +91,5 @@ Public Class ElencoTests
         Clicca(f, "Button18")
         Verifica(Sql("SELECT ID FROM StoricoListaVendite WHERE IDLista=8002 AND Cancellato=1").Count = 1, "segnato Cancellato")
         Verifica(Cerca(f) = CartaA, "tolto dall'elenco")
-    End Sub
-
-    Public Sub EsportaPerDelegatoInDemo()
-        Dati()
-        Dim f = NuovoForm()
-        Campo(f, "RadioButton9").Checked = True
-        Campo(f, "RadioButton6").Checked = True
-        Cerca(f)
-        ClicRiga(f, CartaA)
-        Messaggi.Clear()
-        Clicca(f, "Button12")
-        Verifica(Messaggi.Any(Function(m) m.Contains("Nella Versione DEMO non è consentito")), "rifiuto in DEMO: " & String.Join(" | ", Messaggi))
-        Verifica(Campo(f, "TextBox42").Text.Contains("<numDocumento>11</numDocumento>"), "XML del documento scelto")
     End Sub
 End Class

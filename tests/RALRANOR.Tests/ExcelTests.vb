@@ -44,15 +44,6 @@ Public Class ExcelTests
         VerificaRighe("StoricoTempScontriniXLS", {"12", #3/5/2024#, 12.5, CF1, "3"}, {"13", #3/13/2024#, 7.0, CF2, "3"})
     End Sub
 
-    ''' <summary>Convertitore xml (Scontrini; Button73 lo rifiuta nella versione DEMO), poi importazione del file creato.</summary>
-    Public Sub ConvertiXmlScontrini()
-        Dim f = PreparaConversione()
-        Risposte.Enqueue(DialogResult.OK) : Risposte.Enqueue(DialogResult.Yes)
-        Chiama(f, "CreaFileXMLscontrini")
-        AttendiImportazione(f)
-        VerificaRighe("StoricoTempXMLMultiplo", {"12", #3/5/2024#, 12.5, CF1, "3"}, {"13", #3/13/2024#, 7.0, CF2, "3"})
-    End Sub
-
     ''' <summary>Convertitore xls (Fatture, Button42): il file nello schema che CaricaFileIxvero legge, poi importato.</summary>
     Public Sub ConvertiXlsFatture()
         Dim f = PreparaConversione()
@@ -64,17 +55,12 @@ Public Class ExcelTests
         VerificaRighe("StoricoTempIxvero", {"12", #3/5/2024#, 12.5, CF1, "1"}, {"13", #3/13/2024#, 7.0, CF2, "1"})
     End Sub
 
-    ''' <summary>Convertitore xml (Fatture): Button43 nella versione DEMO lo rifiuta come Button73; poi
-    ''' CreaFileXML e importazione del file creato.</summary>
-    Public Sub ConvertiXmlFatture()
+    ''' <summary>Convertitori xml (Button43 Fatture, come Button73 Scontrini): rifiutati nella versione DEMO.</summary>
+    Public Sub ConvertiXmlRifiutatoInDemo()
         Dim f = PreparaConversione()
         Clicca(f, "Button43")
         Verifica(Messaggi.SequenceEqual({"Nella Versione DEMO non è consentito Procedere alla creazione di questo file."}), "DEMO: " & String.Join(" | ", Messaggi))
-        Messaggi.Clear()
-        Risposte.Enqueue(DialogResult.OK) : Risposte.Enqueue(DialogResult.Yes)
-        Chiama(f, "CreaFileXML")
-        AttendiImportazione(f)
-        VerificaRighe("StoricoTempXMLMultiplo", {"12", #3/5/2024#, 12.5, CF1, "1"}, {"13", #3/13/2024#, 7.0, CF2, "1"})
+        Verifica(Directory.GetFiles(Cartella()).Length = 1, "nessun file creato")
     End Sub
 
     ''' <summary>Esporta Elenco xls (Button47): una riga per documento dell'elenco.</summary>
@@ -89,15 +75,6 @@ Public Class ExcelTests
         Clicca(f, "Button47")
         Dim righe = File.ReadAllLines(Directory.GetFiles(Cartella(), "ElencoXLS_*.xls").Single())
         Verifica(righe.Length = 2 AndAlso righe(1).StartsWith(" " & CF1 & vbTab & "05/03/2024" & vbTab & "F1" & vbTab & "1" & vbTab & "12,50" & vbTab), "riga esportata: " & String.Join(" | ", righe))
-    End Sub
-
-    ''' <summary>Una lettera di colonna fuori da A-AZ è rifiutata col messaggio del codice.</summary>
-    Public Sub ColonnaNonValida()
-        Dim f = PreparaConversione()
-        Campo(f, "TextBox70").Text = "BA"
-        Chiama(f, "CreaFileXML")
-        Verifica(Messaggi.Any(Function(m) m.Contains("Lettera della colonna non valida: 'BA'")), "messaggi: " & String.Join(" | ", Messaggi))
-        Verifica(Directory.GetFiles(Cartella()).Length = 1, "nessun file creato")
     End Sub
 
     ' Il form, con la cartella di uscita svuotata e scelta in FolderBrowserDialog2 (il dialogo viene

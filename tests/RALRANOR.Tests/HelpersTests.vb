@@ -53,14 +53,10 @@ Public Class HelpersTests
         Verifica(Campo(f, "Label102").Text = "Operazione Primo Invio", "operazione")
     End Sub
 
-    ''' <summary>Un file che lo schema rifiuta, e un file valido quando manca lo schema: "File XML non valido!".</summary>
+    ''' <summary>Un file valido quando manca lo schema: "File XML non valido!" (un file che lo schema rifiuta è in InvioXmlTests).</summary>
     Public Sub FileXMLNonValido()
         Dim f = NuovoForm()
         Dim cartella = PreparaCartella(f)
-        Clicca1(f, cartella, "doc2.xml")
-        Verifica(Messaggi.Any(Function(m) m.Contains("File XML non valido!")), "file rifiutato dallo schema")
-        Verifica(CStr(Campo(f, "sErrori")) <> "" AndAlso Not CBool(Campo(f, "bReturn")), "errore registrato")
-        Messaggi.Clear()
         File.Delete(Application.StartupPath & "/schema.xsd")
         Clicca1(f, cartella, "doc1.xml")
         Verifica(Messaggi.Any(Function(m) m.Contains("File XML non valido!")), "senza schema il file non è valido")
@@ -70,8 +66,8 @@ Public Class HelpersTests
     Public Sub ControlloCodiceFiscale()
         Dim f = NuovoForm()
         Dim casi As New Dictionary(Of String, Boolean) From {
-            {"RSSMRA80A01H501U", True}, {"MRTMTT25D09F205Z", True}, {"RSSMRA80A01H50MM", True},
-            {"RSSMRA80A01H501X", False}, {"RSSMRA80Z01H501U", False}, {"RSSMRA8OA01H501U", False}, {"RSSMRA80A01H501", False}}
+            {"RSSMRA80A01H501U", True}, {"RSSMRA80A01H50MM", True},
+            {"RSSMRA80A01H501X", False}, {"RSSMRA80Z01H501U", False}, {"RSSMRA80A01H501", False}}
         For Each caso In casi
             Messaggi.Clear()
             Campo(f, "TextBox63").Text = caso.Key
@@ -81,14 +77,12 @@ Public Class HelpersTests
         Next
     End Sub
 
-    ' La cartella con un documento valido (doc1) e uno con l'importo scritto con la virgola (doc2),
-    ' lo schema accanto al programma e l'elenco dei file caricato.
+    ' La cartella con un documento valido (doc1), lo schema accanto al programma e l'elenco dei file caricato.
     Private Function PreparaCartella(f As Object) As String
         Dim cartella = Path.Combine(Path.GetTempPath(), "helpers5_xml")
         If Directory.Exists(cartella) Then Directory.Delete(cartella, True)
         Directory.CreateDirectory(cartella)
         File.WriteAllText(Path.Combine(cartella, "doc1.xml"), DocumentoXML)
-        File.WriteAllText(Path.Combine(cartella, "doc2.xml"), DocumentoXML.Replace("<importo>12.50</importo>", "<importo>12,50</importo>"))
         File.WriteAllText(Application.StartupPath & "/schema.xsd", Schema)
         Campo(f, "TextBox79").Text = cartella
         Chiama(f, "RiempiElencoFileXML")

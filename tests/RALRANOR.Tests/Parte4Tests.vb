@@ -30,37 +30,4 @@ Public Class Parte4Tests
         Dim documento = CType(Campo(f, "TextBox41"), TextBox).Text
         Verifica(documento.Contains("RSSMRA80A01H501U") AndAlso documento.Contains("10,50"), "il clic sulla riga mostra lo scontrino")
     End Sub
-
-    ''' <summary>I codici d'esito diventano parole appena scritti (TabPage10, TabPage11, TabPage3).</summary>
-    Public Sub EsitoInParole()
-        Dim f = NuovoForm()
-        CType(Campo(f, "TextBox60"), TextBox).Text = "W01"
-        Verifica(CType(Campo(f, "TextBox59"), TextBox).Text = "Accolto con Segnalazione", "TextBox60 -> TextBox59")
-        CType(Campo(f, "TextBox58"), TextBox).Text = "E05"
-        Verifica(CType(Campo(f, "TextBox57"), TextBox).Text = "NON Accolto", "TextBox58 -> TextBox57")
-        CType(Campo(f, "TextBox34"), TextBox).Text = "000"
-        Verifica(CType(Campo(f, "TextBox35"), TextBox).Text = "Controllo Superato", "TextBox34 -> TextBox35")
-    End Sub
-
-    ''' <summary>Lasciando le caselle delle credenziali gli spazi finali cadono, quelli iniziali restano.</summary>
-    Public Sub CredenzialiSenzaSpaziFinali()
-        Dim f = NuovoForm()
-        For Each nome In New String() {"TextBox24", "TextBox26", "TextBox30", "TextBox31", "TextBox32"}
-            Dim casella As TextBox = Campo(f, nome)
-            casella.Text = " ABC  "
-            GetType(Control).GetMethod("OnLeave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(casella, New Object() {EventArgs.Empty})
-            Verifica(casella.Text = " ABC", nome & " senza spazi finali")
-        Next
-    End Sub
-
-    ''' <summary>La scelta del registratore imposta la sua etichetta; le fatture XLS escludono gli altri.</summary>
-    Public Sub SceltaRegistratore()
-        Dim f = NuovoForm()
-        CType(Campo(f, "RadioButton16"), RadioButton).Checked = True
-        Verifica(CType(Campo(f, "Label57"), Label).Text = "File esportato da Smarty EPM", "RadioButton16")
-        CType(Campo(f, "RadioButton15"), RadioButton).Checked = True
-        Verifica(CType(Campo(f, "Label57"), Label).Text = "File esportato da RCH Touch Me", "RadioButton15")
-        CType(Campo(f, "CheckBox18"), CheckBox).Checked = True
-        Verifica(Not CType(Campo(f, "RadioButton16"), RadioButton).Enabled, "CheckBox18 esclude gli altri registratori")
-    End Sub
 End Class

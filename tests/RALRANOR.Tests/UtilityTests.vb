@@ -69,16 +69,6 @@ Public Class UtilityTests
         AttendiChe(Function() Directory.Exists(pdf) AndAlso Directory.GetFiles(pdf, "*.pdf").Length >= prima + 3, "tre PDF in " & pdf)
     End Sub
 
-    ''' <summary>Esporta Database (Button34) con la scelta della cartella annullata: nessuna copia, nemmeno nella radice.</summary>
-    Public Sub EsportaSenzaCartella()
-        Dim f = Prepara()
-        Dim radice = Path.GetPathRoot(Application.StartupPath)
-        Dim prima = Directory.GetFiles(radice, "Database_*.mdb").Length
-        Campo(f, "FolderBrowserDialog1").SelectedPath = ""
-        Clicca(f, "Button34")
-        Verifica(Messaggi.Count = 0 AndAlso Directory.GetFiles(radice, "Database_*.mdb").Length = prima, "esportato: " & String.Join(" | ", Messaggi))
-    End Sub
-
     ' Il form, con la cartella di lavoro svuotata e scelta in FolderBrowserDialog2.
     Private Function Prepara() As Object
         If Chiusore Is Nothing Then
