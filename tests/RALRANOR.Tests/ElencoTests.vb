@@ -2,8 +2,8 @@ Imports System.Reflection
 
 ''' <summary>
 ''' TabPage3 "Esito Singole Trasmissioni": ricerca con i filtri, dettaglio di una riga, eliminazione
-''' dall'elenco (l'esportazione per il delegato, rifiutata in DEMO, è in LicenceTests). I dati sono scontrini come li scrive il programma
-''' del negozio e operazioni registrate.
+''' dall'elenco (l'esportazione per il delegato, rifiutata in DEMO, è in LicenceTests). I dati sono
+''' scontrini come li scrive il programma del negozio e operazioni registrate.
 ''' </summary>
 Public Class ElencoTests
     Private Const CartaA As String = "ELNTST80A01H501A"
