@@ -61,6 +61,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>

@@ -53,6 +53,10 @@ Namespace Global.System.Data.OleDb
             Sqlite = Nothing
         End Sub
 
+        Public Sub Dispose()
+            Close()
+        End Sub
+
         ''' <summary>
         ''' The path as given, or the file of the same name in another letter case, as Windows
         ''' would find it.
