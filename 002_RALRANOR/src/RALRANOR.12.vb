@@ -115,16 +115,18 @@ Partial Public Class RALRANOR
     Private Sub TABSistemaTSGestioneFIX()
 
         Dim oledbConnection As New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & Application.StartupPath & "\Database.mdb;Persist Security Info=False")
-        If oledbConnection.State = ConnectionState.Closed Then
-            oledbConnection.Open()
-        End If
-        Dim SQL As String = "UPDATE SistemaTSGestione SET TipoDiOperazione='I' WHERE TipoDiOperazione='Inserimento'"
-        Dim myCommand As New OleDb.OleDbCommand(SQL, oledbConnection)
-        Dim myAdapter As OleDb.OleDbDataAdapter = myCommand.ExecuteScalar()
-
-        If oledbConnection.State = ConnectionState.Open Then
-            oledbConnection.Close()
-        End If
+        Try
+            If oledbConnection.State = ConnectionState.Closed Then
+                oledbConnection.Open()
+            End If
+            Dim SQL As String = "UPDATE SistemaTSGestione SET TipoDiOperazione='I' WHERE TipoDiOperazione='Inserimento'"
+            Dim myCommand As New OleDb.OleDbCommand(SQL, oledbConnection)
+            Dim myAdapter As OleDb.OleDbDataAdapter = myCommand.ExecuteScalar()
+        Finally
+            If oledbConnection.State = ConnectionState.Open Then
+                oledbConnection.Close()
+            End If
+        End Try
 
     End Sub
 
@@ -330,6 +332,7 @@ Partial Public Class RALRANOR
         'Carico i nuovi schemi XML v6_6 xsd02 per il nuovo invio sospesi da Gennaio 2013
         ' E tracciati Gennaio 2016
         If File.Exists(Application.StartupPath & "\schema.xsd") Then
+            File.Copy(Application.StartupPath & "\schema.xsd", Application.StartupPath & "\schema.xsd.bak", True)
             File.Delete(Application.StartupPath & "\schema.xsd")
         End If
 
@@ -342,6 +345,9 @@ Partial Public Class RALRANOR
                 TCP00.Dispose()
             Catch ex As Exception
                 Cursor.Current = Cursors.Default
+                If File.Exists(Application.StartupPath & "\schema.xsd.bak") Then
+                    File.Copy(Application.StartupPath & "\schema.xsd.bak", Application.StartupPath & "\schema.xsd", True)
+                End If
             End Try
         End If
 
@@ -378,6 +384,7 @@ Partial Public Class RALRANOR
                    "supporta solamente il protocollo di trasmissione TLS1.2" & vbCrLf & vbCrLf &
                    "Questo protocollo non è supportato da Windows XP", MsgBoxStyle.Critical)
             Me.Close()
+            Exit Sub
         End If
 
         ' Apro il resto del programma
@@ -548,6 +555,10 @@ Partial Public Class RALRANOR
         Exit Sub
 
 ErroreRoutine:
+
+        If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
+        If myReader1 IsNot Nothing AndAlso Not myReader1.IsClosed Then myReader1.Close()
+        If objConnection.State = ConnectionState.Open Then objConnection.Close()
 
         If Err.Number <> 0 Then
             MsgBox("Unexpected error" & Str(Err.Number) & " in Form " & Me.Name.ToString & vbCrLf & "Contattare il Fornitore del Software per segnalare l'errore.")

@@ -51,6 +51,12 @@ Namespace Global.System.Data.OleDb
         Public Sub Close()
             Chiuso = True
         End Sub
+
+        Public ReadOnly Property IsClosed As Boolean
+            Get
+                Return Chiuso
+            End Get
+        End Property
     End Class
 
 End Namespace
