@@ -12,7 +12,7 @@ Partial Public Class RALRANOR
 
     ''' <summary>
     ''' Reads NumeroCassa from the row with the highest ID into TextBox21. If the table is empty,
-    ''' reading the column throws, the exception is swallowed and TextBox21 keeps its previous text.
+    ''' reading the column throws and TextBox21 is cleared.
     ''' </summary>
     Private Sub CercaCassa()
         Dim connessione As New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & _
@@ -35,6 +35,7 @@ Application.StartupPath & "\Database.mdb;Persist Security Info=False")
             TextBox21.Text = LeggiRiga(0)
             LeggiRiga.Close()
         Catch ex4 As Exception
+            TextBox21.Text = ""
         End Try
 
         'Se la connessione è aperta, chiudila
@@ -466,7 +467,8 @@ Application.StartupPath & "\Database.mdb;Persist Security Info=False")
             Dim stringaencr As String
             stringaencr = Convert.ToBase64String(encryptedBytes)
             Return stringaencr
-        Catch
+        Catch ex As Exception
+            If testo <> "" Then MsgBox("Impossibile crittografare il codice fiscale: " & ex.Message, MsgBoxStyle.Exclamation)
 
             Return String.Empty
         End Try
