@@ -45,6 +45,7 @@ Partial Public Class RALRANOR
                 End If
             Catch ex As Exception
             Finally
+                ObjConnetionAS.Dispose()
             End Try
         End If
     End Sub
@@ -223,11 +224,11 @@ Partial Public Class RALRANOR
                 f1 = New FileStream(origine, FileMode.Open, FileAccess.Read, FileShare.Read)
                 ReDim MioFileByte(f1.Length)
                 Dim MioFileLU As Integer = f1.Read(MioFileByte, 0, MioFileByte.Length)
-                f2 = New FileStream(Destinazione, FileMode.OpenOrCreate, FileAccess.Write)
+                f2 = New FileStream(Destinazione, FileMode.Create, FileAccess.Write)
                 z = New System.IO.Compression.GZipStream(f2, System.IO.Compression.CompressionMode.Compress, True)
                 z.Write(MioFileByte, 0, MioFileLU)
                 MessageBox.Show("Operazione terminata")
-            Catch ex As ApplicationException
+            Catch ex As Exception
                 MessageBox.Show("Errore: " & ex.Message, "Funzione: Comprimi", MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
             Finally
                 'se non sono diverse da nulla allora sono piene
