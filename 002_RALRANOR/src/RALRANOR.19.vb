@@ -302,7 +302,7 @@ REM riempie DataGridView
             OpenFileDialog3.Filter = "All Files (*.*)|*.*"
         End If
 
-        OpenFileDialog3.ShowDialog()
+        If OpenFileDialog3.ShowDialog() <> DialogResult.OK Then OpenFileDialog3.FileName = ""
 
         ' If the dialog is cancelled, FileName does not point to a file, so the path box is
         ' cleared and nothing is checked.
@@ -508,6 +508,7 @@ REM riempie DataGridView
         Dim rigaletta As String
         rigaletta = ""
 
+        Try
         Do
             rigaletta = RDC.ReadLine()
             If rigaletta IsNot Nothing Then
@@ -571,8 +572,9 @@ REM riempie DataGridView
             End If
         Loop Until rigaletta Is Nothing
 
-
+        Finally
         RDC.Close()
+        End Try
 
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
