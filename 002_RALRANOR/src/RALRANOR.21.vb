@@ -90,13 +90,15 @@ Partial Public Class RALRANOR
                     For i = 0 To Tot600 - 1
 
                         record1216.Read()
+                        Dim record As OleDb.OleDbDataReader = Nothing
+                        Dim record1 As OleDb.OleDbDataReader = Nothing
                         Try
                             LoScontrino = ""
 
                             Query = "SELECT Dispositivo,CodiceFiscale,Data,NumeroScontrino FROM Nettuna600Temp WHERE Data=#" & ddp & "# AND NumeroScontrino=?"
                             Dim Articoli As New OleDbCommand(Query, objConnection)
                             Articoli.Parameters.AddWithValue("@NumeroScontrino", record1216.Item(0))
-                            Dim record As OleDb.OleDbDataReader = Articoli.ExecuteReader()
+                            record = Articoli.ExecuteReader()
                             record.Read()
 
                             ' Column 0 is Dispositivo and column 1 CodiceFiscale, so LoScontrino
@@ -113,7 +115,7 @@ Partial Public Class RALRANOR
                             Query = "SELECT SUM(Prezzo) FROM Nettuna600Temp WHERE Data=#" & ddp & "# AND NumeroScontrino=?"
                             Dim Articoli1 As New OleDbCommand(Query, objConnection)
                             Articoli1.Parameters.AddWithValue("@NumeroScontrino", record1216.Item(0))
-                            Dim record1 As OleDb.OleDbDataReader = Articoli1.ExecuteReader()
+                            record1 = Articoli1.ExecuteReader()
                             record1.Read()
 
                             ' Importo is the total of Prezzo over every row of this receipt on
@@ -127,6 +129,8 @@ Partial Public Class RALRANOR
                             ' that cannot become a String, blanks LoScontrino so this receipt is
                             ' skipped.
                             LoScontrino = ""
+                            If record IsNot Nothing AndAlso Not record.IsClosed Then record.Close()
+                            If record1 IsNot Nothing AndAlso Not record1.IsClosed Then record1.Close()
                         End Try
 
                         ScontrinoInserito = "SI"
@@ -586,6 +590,7 @@ Partial Public Class RALRANOR
         Testo = Testo.Replace("</tipoSpesa>", "</tipoSpesa>" & vbCrLf)
         Testo = Testo.Replace("</importo>", "</importo>" & vbCrLf)
         Testo = Testo.Replace("<documentoSpesa>", "<documentoSpesa>" & vbCrLf)
+        Testo = Testo.Replace("</documentoSpesa>", "</documentoSpesa>" & vbCrLf)
 
         Return Testo
     End Function
@@ -688,11 +693,11 @@ Partial Public Class RALRANOR
                         CF = strNextLine.Replace("<cfCittadino>", "").Replace("</cfCittadino>", "").Replace(" ", "").Replace(vbTab, "")
                     End If
 
-                    If NumeroScontrino <> "" And CF <> "" And LaCassa <> "" And Importo_prima_di_sistemare <> "" Then
+                    If NumeroScontrino <> "" And CF <> "" And LaCassa <> "" And Importo_prima_di_sistemare <> "" And strNextLine.Contains("</documentoSpesa>") Then
 
 
                         ' The tax code is upper-cased only here, for XML input.
-                        InserisciScontrinodaFile(CF.ToUpper, NumeroScontrino, LaCassa, Importo_prima_di_sistemare, Datascontrino)
+                        InserisciScontrinodaFile(CF.ToUpper, NumeroScontrino, LaCassa, ImportoCalc.ToString(), Datascontrino)
                         CF = ""
 
                         NumeroScontrino = ""
