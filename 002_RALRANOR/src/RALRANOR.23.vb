@@ -80,6 +80,7 @@ Partial Public Class RALRANOR
                     drele8 = cmdele8.ExecuteReader()
 
                     Dim NumeroStampante As String = ""
+                    Dim drele3 As OleDbDataReader = Nothing
 
                     Try
                         ' The printer number comes from the first BT line of the closure and is
@@ -89,7 +90,6 @@ Partial Public Class RALRANOR
                         ' of that closure is skipped.
                         sqlaggiorna = "SELECT Battuta FROM BigIITouchTemp WHERE NumeroChiusur=" & drele.Item(0) & " AND Battuta LIKE '%  BT%'"
                         Dim cmdele3 As New OleDbCommand(sqlaggiorna, objConnection)
-                        Dim drele3 As OleDbDataReader
                         drele3 = cmdele3.ExecuteReader()
                         drele3.Read()
 
@@ -98,6 +98,9 @@ Partial Public Class RALRANOR
                         NumeroStampante = NumeroStampante.Substring(NumeroStampante.Length - 3, 3)
                         drele3.Close()
                     Catch ex As Exception
+                        If drele3 IsNot Nothing Then
+                            drele3.Close()
+                        End If
                         NumeroStampante = ""
                     End Try
 
@@ -244,6 +247,7 @@ Partial Public Class RALRANOR
         Dim FF As Integer = FreeFile()
 
         FileOpen(FF, percorsofile, OpenMode.Input)
+        Try
 
         If objConnection.State = ConnectionState.Closed Then
             objConnection.Open()
@@ -316,12 +320,13 @@ Partial Public Class RALRANOR
 
         End While
 
-
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(FF)
+        End Try
     End Sub
 
 #End Region
@@ -333,7 +338,9 @@ Partial Public Class RALRANOR
 
     Private Sub EsportaDB()
 
-        FolderBrowserDialog1.ShowDialog()
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then
+            Exit Sub
+        End If
         Dim PercorsoEsportazione As String = FolderBrowserDialog1.SelectedPath
         ' With no folder chosen (dialog cancelled) nothing is exported, instead of the drive root.
         If System.IO.Directory.Exists(PercorsoEsportazione) = False Then Exit Sub
@@ -407,8 +414,9 @@ Partial Public Class RALRANOR
     ''' database, returns False.
     ''' </summary>
     Private Function VerificaFileDB(ByVal DBdaImportare As String) As Boolean
+        Dim objNuovoconnection As OleDb.OleDbConnection = Nothing
         Try
-            Dim objNuovoconnection As OleDb.OleDbConnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + DBdaImportare + ";Persist Security Info=False")
+            objNuovoconnection = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + DBdaImportare + ";Persist Security Info=False")
             If objNuovoconnection.State = ConnectionState.Closed Then
                 objNuovoconnection.Open()
             End If
@@ -444,6 +452,9 @@ Partial Public Class RALRANOR
 
             Return True
         Catch ex As Exception
+            If objNuovoconnection IsNot Nothing Then
+                objNuovoconnection.Close()
+            End If
             Return False
         End Try
     End Function
