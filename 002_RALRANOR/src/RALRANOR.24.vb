@@ -388,6 +388,7 @@ Partial Public Class RALRANOR
 
         'Apro File
         FileOpen(FileNumber, percorsofile, OpenMode.Input)
+        Try
 
         ' Opens the connection if needed and closes it before returning, so callers must reopen it
         ' afterwards.
@@ -437,13 +438,13 @@ Partial Public Class RALRANOR
 
         Loop
 
-
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(FileNumber)
-
+        End Try
 
 
     End Sub
@@ -465,6 +466,7 @@ Partial Public Class RALRANOR
 
         'Apro File
         FileOpen(FileNumber, percorsofile, OpenMode.Input)
+        Try
 
         If objConnection.State = ConnectionState.Closed Then
             objConnection.Open()
@@ -503,13 +505,13 @@ Partial Public Class RALRANOR
 
         Loop
 
-
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(FileNumber)
-
+        End Try
 
     End Sub
     ''' <summary>
