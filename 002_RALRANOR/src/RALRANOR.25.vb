@@ -27,6 +27,7 @@ Partial Public Class RALRANOR
 
         Dim numero As Integer = FreeFile()
         FileOpen(numero, percorsofile, OpenMode.Input)
+        Try
         ' The connection stays open for the whole file and is closed after the last line.
         If objConnection.State = ConnectionState.Closed Then
             objConnection.Open()
@@ -66,11 +67,13 @@ Partial Public Class RALRANOR
 
         Loop
 
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(numero)
+        End Try
     End Sub
 
     Private Sub TravasaInDatabaseNettunaJet(ByVal percorsofile As String)
@@ -91,6 +94,7 @@ Partial Public Class RALRANOR
 
         Dim numero As Integer = FreeFile()
         FileOpen(numero, percorsofile, OpenMode.Input)
+        Try
         If objConnection.State = ConnectionState.Closed Then
             objConnection.Open()
         End If
@@ -120,11 +124,13 @@ Partial Public Class RALRANOR
 
         Loop
 
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(numero)
+        End Try
     End Sub
 
     ''' <summary>
@@ -231,6 +237,7 @@ Partial Public Class RALRANOR
         Dim xlWb As Object
         Dim xlsh As Object
         xlWb = ExcelObj.Workbooks.Open(percorsofile)
+        Try
         xlsh = xlWb.Worksheets(1)
         xlsh.activate()
         ' SERVE PER SAPERE QUANTE RIGHE SONO POPOLATE
@@ -257,7 +264,7 @@ Partial Public Class RALRANOR
             ' A row is imported only if it has a 16-character tax code, a date containing "/", and
             ' a total that is numeric once commas are removed. Header rows fail these checks and
             ' are skipped.
-            If CodiceFiscaleFINALE.Length <> 16 Then
+            If CodiceFiscaleFINALE Is Nothing OrElse CodiceFiscaleFINALE.Length <> 16 Then
                 trovatoFiscale = False
             End If
 
@@ -265,7 +272,7 @@ Partial Public Class RALRANOR
                 trovatoFiscale = False
             End If
 
-            If IsNumeric(TotaleFINALE.ToString.Replace(",", "")) = False Then
+            If TotaleFINALE Is Nothing OrElse IsNumeric(TotaleFINALE.ToString.Replace(",", "")) = False Then
                 trovatoFiscale = False
             End If
 
@@ -281,6 +288,7 @@ Partial Public Class RALRANOR
             End If
         Next
 
+        Finally
         ' Without Quit, the Excel process started by CreateObject keeps running.
         xlWb.close()
         ExcelObj.quit()
@@ -288,6 +296,7 @@ Partial Public Class RALRANOR
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
+        End Try
 
         ContatoreCassaTotale = ProgressBar1.Maximum
         MsgBox("Totale Fatture Inserite  : " & ContatoreInseriti & vbNewLine & "Totale Fatture Già Inserite Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Fatture Già Inserite da File : " & ContatoreStoricoTempCassa, 64)
@@ -461,6 +470,7 @@ Partial Public Class RALRANOR
         oStreamReader = New StreamReader(file)
         Dim nuovaRiga As String = ""
         Dim oStreamReaderPerNumeroDispositivo As New StreamReader(file)
+        Try
         Dim NumeroDispositivoTempRowReader = ""
         ' This first pass only looks for the device number. It takes the first line containing "
         ' TN ", removes every "TN" and every space, and keeps the last three characters. What
@@ -486,6 +496,7 @@ Partial Public Class RALRANOR
         ' containing " ID ".
         If NumeroDispositivoFINALE = "" Then
             Dim oStreamReaderTEMP0000 As New StreamReader(file)
+            Try
             Dim TempRowReader As String = ""
             Do
                 TempRowReader = oStreamReaderTEMP0000.ReadLine
@@ -502,7 +513,9 @@ Partial Public Class RALRANOR
 
             Loop Until TempRowReader Is Nothing
 
+            Finally
             oStreamReaderTEMP0000.Close()
+            End Try
         End If
 
         Do
@@ -585,7 +598,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until RigaCorrente Is Nothing
 
+        Finally
+        oStreamReaderPerNumeroDispositivo.Close()
         oStreamReader.Close()
+        End Try
 
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
