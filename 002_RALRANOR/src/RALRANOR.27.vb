@@ -45,6 +45,7 @@ Partial Public Class RALRANOR
         Dim objreader2 As System.IO.StreamReader
         objreader2 = New System.IO.StreamReader(file1)
         Dim sFileText2 As String = ""
+        Try
 
         ' A separate first pass finds the register serial. It takes the first line containing " DK
         ' ", strips "DK" and every space, and keeps the last three characters. If no such line
@@ -101,7 +102,7 @@ Partial Public Class RALRANOR
                         ' This assumes the label starts the line. "SCONTR. FISCALE N. " is 19
                         ' characters, so up to 4 characters after it are taken as the receipt
                         ' number.
-                        codicefisccollegato = sFileText.Substring(19, 4).Replace(" ", "")
+                        codicefisccollegato = sFileText.Substring(19, Math.Min(4, sFileText.Length - 19)).Replace(" ", "")
                     End If
                     If sFileText.Contains("C.F. / P.IVA DEL CLIENTE") = True Then
                         ' The tax code is on the following line. Reading it here consumes that
@@ -126,7 +127,10 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until sFileText Is Nothing
+        Finally
         objreader.Close()
+        objreader2.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
