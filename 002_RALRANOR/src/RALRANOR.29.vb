@@ -100,7 +100,9 @@ Partial Public Class RALRANOR
             MsgBox("Nessun File Selezionato.", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
+            Exit Sub
+        End If
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
             ColCF = CalcolaColonna(TextBox70.Text)
             ColDataX = CalcolaColonna(TextBox71.Text)
@@ -114,6 +116,7 @@ Partial Public Class RALRANOR
             ' Option Strict Off.
             Dim excelapp, excelworkbooks, excelsheet ' run-time only variables
             excelapp = CreateObject("Excel.Application")
+            Try
             excelworkbooks = excelapp.Workbooks.Open(TextBox68.Text)
             excelsheet = excelworkbooks.Worksheets(1)
             excelsheet.activate()
@@ -138,7 +141,7 @@ Partial Public Class RALRANOR
                         ' column.
                         CodiceCliente = excelsheet.Cells(i, ColDataX).Value.ToString.TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         CodiceCliente = ""
                     End Try
 
@@ -147,7 +150,7 @@ Partial Public Class RALRANOR
                         ' is stripped because a date cell's text carries a midnight time.
                         DataScarico = excelsheet.Cells(i, ColDisp).Value.ToString.Replace(" 00:00:00", "").TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         DataScarico = ""
                     End Try
 
@@ -156,7 +159,7 @@ Partial Public Class RALRANOR
                         ' by IsNumeric and CDbl here.
                         TotaleContabile = excelsheet.Cells(i, ColImporto).Value.ToString.Replace(".", ",").ToString.TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         TotaleContabile = ""
                     End Try
 
@@ -164,7 +167,7 @@ Partial Public Class RALRANOR
                         CFString = excelsheet.Cells(i, ColCF).Value.ToString.TrimEnd(" ").Replace(" ", "")
                         'Codice Fiscale
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         CFString = ""
                     End Try
 
@@ -267,8 +270,10 @@ Partial Public Class RALRANOR
                     NumRighe = NumRighe + 1
                 End Try
             Next
-            excelworkbooks.close()
-            excelapp.quit()
+            Finally
+                If excelworkbooks IsNot Nothing Then excelworkbooks.close()
+                excelapp.quit()
+            End Try
             Dim NumeroDocumentoStringa, MeseStringa, GiornoString, MinutiStringa, SecondiStringa As String
             NumeroDocumentoStringa = ""
             MeseStringa = ""
