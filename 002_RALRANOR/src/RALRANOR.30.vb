@@ -21,6 +21,7 @@ Partial Public Class RALRANOR
         myExcelWorkbook = myExcel.Workbooks.Open(percorsofile)
         myExcelWorksheet = myExcelWorkbook.Worksheets(1)
 
+        Try
         myExcelWorksheet.activate()
         Dim intCounter As Integer
         Dim Riga As Integer
@@ -46,11 +47,11 @@ Partial Public Class RALRANOR
             DataCorretta = True
             ' A tax code must be exactly 16 characters; a shorter or padded value rejects the
             ' row.
-            If cf.Length <> 16 Then DataCorretta = False
-            If DataStringa Is Nothing OrElse Not DataStringa.Contains("/") Then DataCorretta = False
+            If cf Is Nothing OrElse cf.Length <> 16 Then DataCorretta = False
+            If DataStringa Is Nothing OrElse Not DataStringa.Contains("/") OrElse DataStringa.Length < 10 Then DataCorretta = False
             ' Commas are removed only for this check, and the total is passed on with its
             ' commas.
-            If Not IsNumeric(TotaleScontrino.ToString.Replace(",", "")) Then DataCorretta = False
+            If TotaleScontrino Is Nothing OrElse Not IsNumeric(TotaleScontrino.ToString.Replace(",", "")) Then DataCorretta = False
 
             If DataCorretta = True Then
                 ' The date is rebuilt from positions 0-1, 3-4 and 6-9, so column B must hold
@@ -64,10 +65,12 @@ Partial Public Class RALRANOR
             End If
         Next
 
+        Finally
         ' Closing the workbook and then quitting shuts the Excel application started by
         ' CreateObject.
         myExcelWorkbook.close()
         myExcel.quit()
+        End Try
 
 
 
@@ -132,10 +135,12 @@ Partial Public Class RALRANOR
         Dim filedaEstrarre As String = file1
         ' A first line longer than 24 characters means the export has no line breaks, so the
         ' rest of the file is cut into 24-character lines in a temporary file. This first line
-        ' is consumed here and is not part of the cut text. The file must hold at least one
-        ' line, since ReadLine returns Nothing at end of file.
-        If objReader.ReadLine.ToString.Length > 24 Then
+        ' is consumed here and is not part of the cut text, unless it is the whole file. The
+        ' file must hold at least one line, since ReadLine returns Nothing at end of file.
+        Dim PrimaLinea As String = objReader.ReadLine
+        If PrimaLinea.ToString.Length > 24 Then
             Dim testuale As String = (objReader.ReadToEnd())
+            If testuale = "" Then testuale = PrimaLinea
 
             Dim Lunghezzatesto As Integer = testuale.Length
 
