@@ -156,6 +156,9 @@ Partial Public Class RALRANOR
 
                         Catch ex As Exception
 
+                            If objReader3 IsNot Nothing AndAlso Not objReader3.IsClosed Then
+                                objReader3.Close()
+                            End If
                             CFCliente = ""
 
                         End Try
@@ -243,10 +246,8 @@ Partial Public Class RALRANOR
         Dim ControlloCodiceFiscale As Boolean = True
 
 
-        ' Cancelling the dialog keeps any earlier SelectedPath. After a previous choice, a cancel
-        ' still exports to that folder. With no earlier choice, the path is empty, Exists returns
-        ' False and nothing is written.
-        FolderBrowserDialog2.ShowDialog()
+        ' Cancelling the dialog exports nothing, even though any earlier SelectedPath is kept.
+        If FolderBrowserDialog2.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
 
         If System.IO.Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
 
