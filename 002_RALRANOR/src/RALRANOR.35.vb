@@ -36,10 +36,12 @@ Partial Public Class RALRANOR
         stringLenght = 0
         ' This ReadLine consumes the first line. A first line over 24 characters marks an export
         ' without line breaks. Only the text after it is cut into 24-character lines, so the first
-        ' line itself never reaches the temporary file. Otherwise the original file is parsed from
-        ' its start.
-        If file.ReadLine().ToString.Length > 24 Then
+        ' line itself never reaches the temporary file, unless it is the whole file. Otherwise the
+        ' original file is parsed from its start.
+        Dim PrimaRiga As String = file.ReadLine()
+        If PrimaRiga.ToString.Length > 24 Then
             ContenutoFile = file.ReadToEnd()
+            If ContenutoFile = "" Then ContenutoFile = PrimaRiga
             stringLenght = ContenutoFile.Length
             ' Chunks start at 0, 25, 50 and so on. The body adds 24 and Next adds 1, so the
             ' character after each 24-character chunk is never copied. When fewer than 24
@@ -65,6 +67,7 @@ Partial Public Class RALRANOR
         Dim sr As New StreamReader(percorsofile)
         Dim line As String = ""
 
+        Try
         Do
             line = sr.ReadLine()
             If Not line Is Nothing Then
@@ -125,8 +128,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until line Is Nothing
-
-        sr.Close()
+        Finally
+            sr.Close()
+        End Try
 
         ' The shared connection is closed only if it is still open at the end of the import.
         If Not objConnection.State = ConnectionState.Open Then
