@@ -20,9 +20,10 @@ Partial Public Class RALRANOR
         Dim strDispositivo As String = ""
 
         Dim lettore1 As System.IO.StreamReader
-        Dim lettore2 As System.IO.StreamReader
+        Dim lettore2 As System.IO.StreamReader = Nothing
         Dim stringa4 As String
         lettore1 = New System.IO.StreamReader(file) ' apro il file che voglio leggere
+        Try
         stringa1 = ""
         ' Second reader on the same file, used only for the device scan. StreamReader opens the
         ' file with read sharing, so both readers can be open together.
@@ -51,9 +52,9 @@ Partial Public Class RALRANOR
                 End If
                 If stringa4.Contains("DATA  : ") And stringa4.Contains("-") Then
                     ' The line after a date line holds the device at columns 20-22. A date line
-                    ' that ends the file gives Nothing here, and Contains throws.
+                    ' that ends the file gives Nothing here, and the scan ends.
                     stringa4 = lettore2.ReadLine()
-                    If stringa4.Contains("            ") And stringa4.Contains("         ") Then
+                    If stringa4 IsNot Nothing AndAlso (stringa4.Contains("            ") And stringa4.Contains("         ")) Then
                         strDispositivo = stringa4.Substring(20, 3)
                         Exit Do
                     End If
@@ -125,12 +126,12 @@ Partial Public Class RALRANOR
                         ' The tax code sits on the line after the label, 16 characters from column
                         ' 8, so that line must exist and be at least 24 characters long.
                         stringa1 = lettore1.ReadLine
-                        CodiceFiscaleCliente = stringa1.Substring(8, 16)
+                        If stringa1 IsNot Nothing AndAlso stringa1.Length >= 24 Then CodiceFiscaleCliente = stringa1.Substring(8, 16)
                     End If
 
-                    If stringa1.Contains("C.F. / P.IVA DEL CLIENTE") Then
+                    If stringa1 IsNot Nothing AndAlso stringa1.Contains("C.F. / P.IVA DEL CLIENTE") Then
                         stringa1 = lettore1.ReadLine
-                        CodiceFiscaleCliente = stringa1.Substring(8, 16)
+                        If stringa1 IsNot Nothing AndAlso stringa1.Length >= 24 Then CodiceFiscaleCliente = stringa1.Substring(8, 16)
 
                     End If
 
@@ -157,7 +158,10 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until stringa1 Is Nothing
+        Finally
         lettore1.Close()
+        If lettore2 IsNot Nothing Then lettore2.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
 
@@ -219,9 +223,10 @@ Partial Public Class RALRANOR
         Dim strDispositivo As String = ""
 
         Dim lettore1 As System.IO.StreamReader
-        Dim lettore2 As System.IO.StreamReader
+        Dim lettore2 As System.IO.StreamReader = Nothing
         Dim stringa4 As String
         lettore1 = New System.IO.StreamReader(file) ' apro il file che voglio leggere
+        Try
         stringa1 = ""
         lettore2 = New System.IO.StreamReader(file) ' apro il file che voglio leggere
         stringa4 = ""
@@ -301,7 +306,10 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until stringa1 Is Nothing
+        Finally
         lettore1.Close()
+        If lettore2 IsNot Nothing Then lettore2.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
 
@@ -333,6 +341,7 @@ Partial Public Class RALRANOR
 
         Dim lettore1 As System.IO.StreamReader
         lettore1 = New System.IO.StreamReader(file1) ' apro il file che voglio leggere
+        Try
         stringa1 = ""
 
         Do
@@ -393,7 +402,9 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until stringa1 Is Nothing
+        Finally
         lettore1.Close()
+        End Try
         MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " _
                & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Edit EPM : " _
                & ContatoreStoricoTempCassa, vbInformation)
@@ -444,10 +455,11 @@ Partial Public Class RALRANOR
         Dim DataFattura As Date = Date.Today
         Dim strDispositivo As String = ""
 
-        Dim lettore1 As System.IO.StreamReader
+        Dim lettore1 As System.IO.StreamReader = Nothing
         Dim lettore2 As System.IO.StreamReader
         Dim stringa4 As String
         lettore2 = New System.IO.StreamReader(percorsofile) ' apro il file che voglio leggere
+        Try
         stringa4 = ""
 
         ' The device is read at columns 26-28 of the first "MATR." line long enough to hold it;
@@ -574,6 +586,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until stringa1 Is Nothing
         lettore1.Close()
+        Finally
+            If lettore1 IsNot Nothing Then lettore1.Close()
+            lettore2.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
 
@@ -719,6 +735,7 @@ Partial Public Class RALRANOR
         Dim StringadiControllo As String = ""
         Dim lettore1 As System.IO.StreamReader
         lettore1 = New System.IO.StreamReader(file1) ' apro il file che voglio leggere
+        Try
         stringa1 = ""
         Do
             stringa1 = lettore1.ReadLine() ' leggo una riga del file
@@ -791,7 +808,9 @@ Partial Public Class RALRANOR
 
 
         Loop Until stringa1 Is Nothing
+        Finally
         lettore1.Close()
+        End Try
 
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
