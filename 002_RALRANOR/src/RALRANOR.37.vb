@@ -288,6 +288,7 @@ Partial Public Class RALRANOR
         Dim objReader As New StreamReader(file1)
         Dim linea As String
         linea = ""
+        Try
         ' CaricoFileRiuscito is the state: "SI" while collecting after a header, "NO" between
         ' receipts. In the "NO" state every line except a header is ignored.
         Do
@@ -363,8 +364,9 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until linea Is Nothing
-
-        objReader.Close()
+        Finally
+            objReader.Close()
+        End Try
         ' Closes the shared connection if it is still open after the inserts. objConnection must
         ' already be assigned or this line throws NullReferenceException.
         If objConnection.State = ConnectionState.Open Then
