@@ -58,6 +58,8 @@ Partial Public Class RALRANOR
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
 
 
+            Dim MyXLS As Object = Nothing
+            Dim MyWB As Object = Nothing
             Try
 
                 ColonnaCodFisc = CalcolaColonna(TextBox70.Text)
@@ -70,8 +72,6 @@ Partial Public Class RALRANOR
                     ColonnaCodFiscInserito = CalcolaColonna(TextBox74.Text)
                 End If
 
-                Dim MyXLS As Object
-                Dim MyWB As Object
                 Dim MyWS As Object
 
                 ' Excel is driven through late-bound COM, so it must be installed on the machine.
@@ -129,10 +129,14 @@ Partial Public Class RALRANOR
 
                     'Eseguo i Diversi Controlli e Trasformazioni dei dati
                     If TextBox74.Text.Replace(" ", "") <> "" Then
-                        ' Unlike the four reads above, this read has no per-row handler, so an
-                        ' empty cell here reaches the outer Catch and no file is written for any
-                        ' row.
-                        ImportoTotale = MyWS.Cells(I, ColonnaCodFiscInserito).Value.ToString.Replace(".", ",")
+                        ' Like the four reads above, an empty cell here lists the row as a problem
+                        ' and leaves the field empty, so the row is skipped.
+                        Try
+                            ImportoTotale = MyWS.Cells(I, ColonnaCodFiscInserito).Value.ToString.Replace(".", ",")
+                        Catch ex As Exception
+                            RigheProblematiche = RigheProblematiche & "Problema nella riga " & I
+                            ImportoTotale = ""
+                        End Try
                         If IsNumeric(ImportoTo) And IsNumeric(ImportoTotale) Then
                             ' The optional column is added to the amount. Multiplying by 1 forces
                             ' numeric conversion, which follows the current culture, and the sum
@@ -240,7 +244,9 @@ Partial Public Class RALRANOR
                 ' Excel is closed before the file is written, so the workbook is released even if
                 ' writing fails.
                 MyWB.close()
+                MyWB = Nothing
                 MyXLS.quit()
+                MyXLS = Nothing
                 Dim NomeFileDaCreare As String
 
                 Dim MeseG As String = ""
@@ -298,6 +304,14 @@ Partial Public Class RALRANOR
 
 
             Catch ex As Exception
+                Try
+                    If MyWB IsNot Nothing Then MyWB.close()
+                Catch
+                End Try
+                Try
+                    If MyXLS IsNot Nothing Then MyXLS.quit()
+                Catch
+                End Try
                 MsgBox(ex.ToString, MsgBoxStyle.Critical)
             End Try
         End If
