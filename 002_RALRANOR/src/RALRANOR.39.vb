@@ -55,6 +55,7 @@ Partial Public Class RALRANOR
 
         Dim LineFromFileVerifica As String = ""
         Dim streamReaderVerifica As New StreamReader(file)
+        Try
 
         LineFromFile = ""
 
@@ -170,8 +171,11 @@ Partial Public Class RALRANOR
             End If
         Loop Until LineFromFile Is Nothing
 
-        'Chiude il file aperto
-        streamReader.Close()
+        Finally
+            'Chiude il file aperto
+            streamReaderVerifica.Close()
+            streamReader.Close()
+        End Try
         ' The connection is closed once, after the whole file has been read, and not after each
         ' receipt.
         If objConnection.State = ConnectionState.Open Then
@@ -230,6 +234,7 @@ Partial Public Class RALRANOR
 
         Dim LineFromFileVerifica As String = ""
         Dim streamReaderVerifica As New StreamReader(file)
+        Try
 
         LineFromFile = ""
 
@@ -310,8 +315,11 @@ Partial Public Class RALRANOR
             End If
         Loop Until LineFromFile Is Nothing
 
-        'Chiude il file aperto
-        streamReader.Close()
+        Finally
+            'Chiude il file aperto
+            streamReaderVerifica.Close()
+            streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -368,6 +376,7 @@ Partial Public Class RALRANOR
 
         Dim LineFromFile As String
         Dim streamReader As New StreamReader(file1)
+        Try
 
         LineFromFile = ""
 
@@ -449,8 +458,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until LineFromFile Is Nothing
 
-        'Chiude il file aperto
-        streamReader.Close()
+        Finally
+            'Chiude il file aperto
+            streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -629,6 +640,7 @@ Partial Public Class RALRANOR
 
         Dim LineFromFile As String
         Dim streamReader As New StreamReader(file)
+        Try
 
         LineFromFile = ""
 
@@ -685,10 +697,10 @@ Partial Public Class RALRANOR
 
                     If LineFromFile.Contains("cod. Fiscale / P. IVA") = True Then
                         LineFromFile = streamReader.ReadLine
-                        ' The CF is exactly sixteen characters from column 9 of the next line. A
-                        ' shorter line throws. After this, LineFromFile holds that next line, so
+                        ' The CF is up to sixteen characters from column 9 of the next line, with
+                        ' padding trimmed. After this, LineFromFile holds that next line, so
                         ' the "C.F." test below looks at it and not at the label line.
-                        CF = LineFromFile.Substring(9, 16)
+                        CF = Mid(LineFromFile, 10, 16).Trim()
                     End If
                     If LineFromFile.Contains("C.F.") = True Then
                         CF = LineFromFile.Replace("C.F.", "").Replace(" ", "")
@@ -730,8 +742,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until LineFromFile Is Nothing
 
-        'Chiude il file aperto
-        streamReader.Close()
+        Finally
+            'Chiude il file aperto
+            streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
