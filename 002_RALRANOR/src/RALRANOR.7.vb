@@ -52,10 +52,11 @@ Partial Public Class RALRANOR
                 Cursor.Current = Cursors.Default
             End Try
         Else
-            File.Delete(Application.StartupPath & "\TORVALIOAggiornamentiRALRANOR.exe")
             Try
                 Cursor.Current = Cursors.WaitCursor
-                TCP00.DownloadFile("http://www.updates.example/public/Software/IFCSSTSIFCS/TORVALIOAggiornamentiRALRANOR.exe", Application.StartupPath & "\TORVALIOAggiornamentiRALRANOR.exe")
+                TCP00.DownloadFile("http://www.updates.example/public/Software/IFCSSTSIFCS/TORVALIOAggiornamentiRALRANOR.exe", percorso & ".tmp")
+                File.Delete(Application.StartupPath & "\TORVALIOAggiornamentiRALRANOR.exe")
+                File.Move(percorso & ".tmp", Application.StartupPath & "\TORVALIOAggiornamentiRALRANOR.exe")
                 Cursor.Current = Cursors.Default
                 TCP00.Dispose()
             Catch ex As Exception
@@ -222,6 +223,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sql, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -245,6 +248,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sql, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -268,6 +273,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sql, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -291,6 +298,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sql, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -314,6 +323,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sql, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -337,6 +348,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sql, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -361,6 +374,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sqlF, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
@@ -385,6 +400,8 @@ Partial Public Class RALRANOR
             Dim SqlCommand2 As OleDbCommand = New OleDbCommand(sqlF, DbCon)
             Dim adapter2 As OleDbDataAdapter = SqlCommand2.ExecuteScalar
             If DbCon.State = ConnectionState.Open Then DbCon.Close()
+        Finally
+            DbCon.Close()
         End Try
     End Sub
 
