@@ -62,6 +62,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
