@@ -67,10 +67,12 @@ Partial Public Class RALRANOR
             Dim da2 As OleDbDataAdapter
             da2 = cmd2.ExecuteScalar
             ' This close runs only if both CREATE statements succeeded. When one throws, the
-            ' connection is left as it is.
+            ' connection is released in the Finally block.
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -116,6 +118,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -161,6 +165,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -205,6 +211,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -250,6 +258,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -294,6 +304,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -338,6 +350,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -382,6 +396,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -426,6 +442,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -470,6 +488,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -514,6 +534,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -558,6 +580,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -602,6 +626,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -646,6 +672,8 @@ Partial Public Class RALRANOR
             If con.State = ConnectionState.Open Then
                 con.Close()
             End If
+        Finally
+            con.Dispose()
         End Try
     End Sub
 End Class
