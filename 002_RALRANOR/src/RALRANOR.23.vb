@@ -388,7 +388,7 @@ Partial Public Class RALRANOR
 
     Private Sub Button36_Click(sender As Object, e As EventArgs) Handles Button36.Click
 
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
         Dim PercorsoEsportazione As String = OpenFileDialog1.FileName
 
         If System.IO.File.Exists(PercorsoEsportazione) Then

@@ -159,7 +159,7 @@ Partial Public Class RALRANOR
     End Sub
 
     Private Sub Button41_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button41.Click
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
         ' A cancelled dialog or a missing file clears the path field.
         If File.Exists(OpenFileDialog1.FileName) = True Then
             TextBox68.Text = OpenFileDialog1.FileName

@@ -41,7 +41,7 @@ Partial Public Class RALRANOR
             Exit Sub
         End If
 
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
         If Not System.IO.Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
             Exit Sub
         End If

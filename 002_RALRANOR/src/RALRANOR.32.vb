@@ -442,7 +442,7 @@ Partial Public Class RALRANOR
     End Sub
 
     Private Sub Button56_Click(sender As Object, e As EventArgs) Handles Button56.Click
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) = True Then
             TextBox77.Text = FolderBrowserDialog2.SelectedPath
         Else

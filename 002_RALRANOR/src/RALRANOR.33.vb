@@ -369,7 +369,7 @@ Partial Public Class RALRANOR
 #Region "Invio dati da File XML"
     Private Sub Button59_Click(sender As Object, e As EventArgs) Handles Button59.Click ' Dividi File XML
         ProgressBar5.Value = 0
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) = True Then
             DividiFile()
         End If
@@ -468,7 +468,7 @@ Partial Public Class RALRANOR
     End Sub
 
     Private Sub Button58_Click(sender As Object, e As EventArgs) Handles Button58.Click ' Seleziona File da dividere
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
         If File.Exists(OpenFileDialog1.FileName) = True Then TextBox78.Text = OpenFileDialog1.FileName Else TextBox78.Text = ""
     End Sub
 
@@ -477,7 +477,7 @@ Partial Public Class RALRANOR
     End Sub
 
     Private Sub Button60_Click(sender As Object, e As EventArgs) Handles Button60.Click ' Seleziona Cartella Files
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) = True Then
             TextBox79.Text = FolderBrowserDialog2.SelectedPath
             RiempiElencoFileXML()

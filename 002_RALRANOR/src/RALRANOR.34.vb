@@ -29,10 +29,9 @@ Partial Public Class RALRANOR
         If DataGridView6.RowCount > 0 Then
 
             'apro cartella
-            FolderBrowserDialog2.ShowDialog()
-            ' The dialog result is not checked; the folder test alone decides whether to run. A
-            ' cancel with no folder ever chosen ends without a message, while a cancel after an
-            ' earlier choice reuses that folder.
+            If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
+            ' A cancel empties the path, so the folder test alone decides whether to run, and a
+            ' cancel ends without a message.
             If Directory.Exists(FolderBrowserDialog2.SelectedPath) = True Then
                 PDFpronti = 0
                 PDFnonpronti = 0

@@ -52,7 +52,7 @@ Partial Public Class RALRANOR
             Exit Sub
         End If
 
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
 
         ' If no folder was ever chosen, the path does not exist and nothing is done.
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) Then

@@ -31,7 +31,7 @@ Partial Public Class RALRANOR
             MsgBox("Nessun File Selezionato.", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
         If IO.Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
             ColCF = CalcolaColonna(TextBox70.Text)
             ColNumero = CalcolaColonna(TextBox71.Text)

@@ -289,7 +289,7 @@ Partial Public Class RALRANOR
             MsgBox("Non è stato Selezionato nessun Invio che sia andato a buon fine!", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        FolderBrowserDialog2.ShowDialog()
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then FolderBrowserDialog2.SelectedPath = ""
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) = True Then
             PDFpronti = 0
             PDFnonpronti = 0

@@ -80,7 +80,7 @@ Partial Public Class RALRANOR
     End Function
 
     Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click ' Seleziona File XML
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
         If File.Exists(OpenFileDialog1.FileName) = True Then TextBox45.Text = OpenFileDialog1.FileName Else TextBox45.Text = ""
         CaricaFileXMLSingolo()
     End Sub
