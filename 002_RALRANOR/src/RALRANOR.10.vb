@@ -106,6 +106,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -144,6 +146,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 
@@ -193,6 +197,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Close()
         End Try
         ' This check runs after the table check. A freshly created SistemaTSOpzioni lacks
         ' TipologiaAttività, so a new database reaches the full layout in this same call. It runs
@@ -238,6 +244,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 
@@ -278,6 +286,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 
@@ -320,6 +330,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -361,6 +373,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -402,6 +416,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -443,6 +459,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -484,6 +502,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -519,6 +539,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 
@@ -555,6 +577,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 
@@ -591,6 +615,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 
@@ -627,6 +653,8 @@ Partial Public Class RALRANOR
             If conni.State = ConnectionState.Open Then
                 conni.Close()
             End If
+        Finally
+            conni.Dispose()
         End Try
     End Sub
 

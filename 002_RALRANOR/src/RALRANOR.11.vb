@@ -50,8 +50,8 @@ Partial Public Class RALRANOR
             adapter = CMD.ExecuteScalar()
 
             ' Only the Temp table is probed, so this table is created only together with it. If it
-            ' already exists while the Temp table is missing, this CREATE throws out of the Catch
-            ' and the connection stays open.
+            ' already exists while the Temp table is missing, this CREATE throws out of the Catch,
+            ' after the Finally has released the connection.
             Query = "create table StoricoTempNettuna300 (ID COUNTER primary key, CodiceFiscale text(255), NumeroDocumento text(255), NumeroDispositivo text(255), DataEmissione Date, TotaleLMN Double, Inviato Int, DataOperazione Date, Protocollo Text(255), CodEsito text(255))"
             Dim CMD2 = New OleDbCommand(Query, ConnString)
             Dim adapter2 As OleDbDataAdapter
@@ -60,6 +60,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -104,6 +106,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -146,6 +150,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -188,6 +194,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -231,6 +239,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -383,6 +393,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -425,6 +437,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -467,6 +481,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -505,6 +521,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -547,6 +565,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -593,6 +613,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
     ''' <summary>
@@ -638,6 +660,8 @@ Partial Public Class RALRANOR
             If ConnString.State = ConnectionState.Open Then
                 ConnString.Close()
             End If
+        Finally
+            ConnString.Dispose()
         End Try
     End Sub
 End Class

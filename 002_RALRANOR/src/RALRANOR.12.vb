@@ -43,6 +43,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Dispose()
         End Try
     End Sub
 
@@ -74,6 +76,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Dispose()
         End Try
     End Sub
 
@@ -109,6 +113,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Dispose()
         End Try
     End Sub
 
@@ -159,6 +165,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Close()
         End Try
 
 
@@ -188,6 +196,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Dispose()
         End Try
 
     End Sub
@@ -221,6 +231,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Dispose()
         End Try
 
     End Sub
@@ -259,6 +271,8 @@ Partial Public Class RALRANOR
             If oledbConnection.State = ConnectionState.Open Then
                 oledbConnection.Close()
             End If
+        Finally
+            oledbConnection.Dispose()
         End Try
 
     End Sub

@@ -105,6 +105,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -144,6 +146,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -183,6 +187,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -222,6 +228,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -260,6 +268,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -297,6 +307,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -335,6 +347,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -373,6 +387,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -411,6 +427,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -448,6 +466,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -485,6 +505,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -522,6 +544,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 
@@ -561,6 +585,8 @@ Partial Public Class RALRANOR
             If conn.State = ConnectionState.Open Then
                 conn.Close()
             End If
+        Finally
+            conn.Dispose()
         End Try
     End Sub
 End Class
