@@ -57,7 +57,9 @@ Partial Public Class RALRANOR
 
             Dim xlApp As Object
             xlApp = CreateObject("Excel.Application")
-            Dim xlWb As Object = xlApp.Workbooks.Open(TextBox68.Text)
+            Dim xlWb As Object = Nothing
+            Try
+            xlWb = xlApp.Workbooks.Open(TextBox68.Text)
             Dim xlWs As Object = xlWb.Worksheets(1)
             xlWs.activate()
             Dim ENDRIGA As Integer = 1
@@ -78,7 +80,7 @@ Partial Public Class RALRANOR
                 Try
                     myNumCol = xlWs.Cells(RigaAttuale, xcolumn2).Value.ToString.TrimEnd(" ")
                 Catch ex As Exception
-                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale
+                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale & vbNewLine
                     myNumCol = ""
                 End Try
                 Try
@@ -86,7 +88,7 @@ Partial Public Class RALRANOR
                     ' check below sees only the date part.
                     myData = xlWs.Cells(RigaAttuale, xcolumn3).Value.ToString.Replace(" 00:00:00", "").TrimEnd(" ")
                 Catch ex As Exception
-                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale
+                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale & vbNewLine
                     myData = ""
                 End Try
                 Try
@@ -94,7 +96,7 @@ Partial Public Class RALRANOR
                     ' 12.5 becomes "12,5".
                     myPrezzoTotale = xlWs.Cells(RigaAttuale, xcolumn4).Value.ToString.Replace(".", ",").ToString.TrimEnd(" ")
                 Catch ex As Exception
-                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale
+                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale & vbNewLine
                     myPrezzoTotale = ""
                 End Try
                 Try
@@ -102,7 +104,7 @@ Partial Public Class RALRANOR
                     ' characters.
                     myCF = xlWs.Cells(RigaAttuale, xcolumn1).Value.ToString.TrimEnd(" ").Replace(" ", "")
                 Catch ex As Exception
-                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale
+                    RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale & vbNewLine
                     myCF = ""
                 End Try
 
@@ -214,8 +216,10 @@ Partial Public Class RALRANOR
                 End If
             Next
             myXML = myXML & "</precompilata>"
-            xlWb.close()
-            xlApp.quit()
+            Finally
+                If xlWb IsNot Nothing Then xlWb.close()
+                xlApp.quit()
+            End Try
 
             Dim nomeDocXML As String
 

@@ -97,7 +97,7 @@ Partial Public Class RALRANOR
                         ' listed as a problem and the field is set to empty.
                         NumDoc = MyWS.Cells(I, ColonnaDocumento).Value.ToString.TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I & vbNewLine
                         NumDoc = ""
                     End Try
                     Try
@@ -105,7 +105,7 @@ Partial Public Class RALRANOR
 
                         DataOrar = MyWS.Cells(I, ColonnaData).Value.ToString.Replace(" 00:00:00", "").TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I & vbNewLine
                         DataOrar = ""
                     End Try
                     Try
@@ -114,7 +114,7 @@ Partial Public Class RALRANOR
                         ImportoTo = MyWS.Cells(I, ColonnaTotalePros).Value.ToString.Replace(".", ",").ToString.TrimEnd(" ")
 
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I & vbNewLine
                         ImportoTo = ""
                     End Try
 
@@ -123,7 +123,7 @@ Partial Public Class RALRANOR
                         ' below.
                         CodFisc = (MyWS.Cells(I, ColonnaCodFisc).Value.ToString).TrimEnd(" ").Replace(" ", "")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & I & vbNewLine
                         CodFisc = ""
                     End Try
 
@@ -134,7 +134,7 @@ Partial Public Class RALRANOR
                         Try
                             ImportoTotale = MyWS.Cells(I, ColonnaCodFiscInserito).Value.ToString.Replace(".", ",")
                         Catch ex As Exception
-                            RigheProblematiche = RigheProblematiche & "Problema nella riga " & I
+                            RigheProblematiche = RigheProblematiche & "Problema nella riga " & I & vbNewLine
                             ImportoTotale = ""
                         End Try
                         If IsNumeric(ImportoTo) And IsNumeric(ImportoTotale) Then

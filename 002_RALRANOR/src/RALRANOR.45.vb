@@ -43,6 +43,7 @@ Partial Public Class RALRANOR
 
             Dim excelapp, excelworkbooks, excelsheet ' run-time only variables
             excelapp = CreateObject("Excel.Application")
+            Try
             excelworkbooks = excelapp.Workbooks.Open(TextBox68.Text)
             excelsheet = excelworkbooks.Worksheets(1)
             excelsheet.activate()
@@ -59,28 +60,28 @@ Partial Public Class RALRANOR
                     Try
                         NumeroDocumento = excelsheet.Cells(i, ColNumero).Value.ToString.TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         NumeroDocumento = ""
                     End Try
 
                     Try
                         DataScarico = excelsheet.Cells(i, ColData).Value.ToString.Replace(" 00:00:00", "").TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         DataScarico = ""
                     End Try
 
                     Try
                         TotaleContabile = excelsheet.Cells(i, ColImporto).Value.ToString.Replace(".", ",").ToString.TrimEnd(" ")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         TotaleContabile = ""
                     End Try
 
                     Try
                         CFString = excelsheet.Cells(i, ColCF).Value.ToString.TrimEnd(" ").Replace(" ", "")
                     Catch ex As Exception
-                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & i & vbNewLine
                         CFString = ""
                     End Try
 
@@ -155,8 +156,10 @@ Partial Public Class RALRANOR
                     NumRighe = NumRighe + 1
                 End Try
             Next
-            excelworkbooks.close()
-            excelapp.quit()
+            Finally
+                If excelworkbooks IsNot Nothing Then excelworkbooks.close()
+                excelapp.quit()
+            End Try
             Dim MeseStringa, GiornoStringa, OraStringa, MinutiStringa, SecondiStringa As String
             MeseStringa = ""
             GiornoStringa = ""
