@@ -268,7 +268,7 @@ Partial Public Class RALRANOR
                 trovatoFiscale = False
             End If
 
-            If DataDocumentoSTR Is Nothing OrElse DataDocumentoSTR.Contains("/") = False Then
+            If DataDocumentoSTR Is Nothing OrElse DataDocumentoSTR.Contains("/") = False OrElse DataDocumentoSTR.Length < 10 Then
                 trovatoFiscale = False
             End If
 
