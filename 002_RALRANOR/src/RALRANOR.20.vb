@@ -562,6 +562,7 @@ Partial Public Class RALRANOR
 
         Dim line As String = ""
         Dim sr1 As StreamReader = New StreamReader(file1)
+        Try
 
         Dim line1 As String = ""
         Do
@@ -673,7 +674,10 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until line Is Nothing
+        Finally
+        sr1.Close()
         sr.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -704,6 +708,7 @@ Partial Public Class RALRANOR
 
         Dim line As String = ""
         Dim sr1 As StreamReader = New StreamReader(file1)
+        Try
 
         Dim line1 As String = ""
         Do
@@ -790,7 +795,10 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until line Is Nothing
+        Finally
+        sr1.Close()
         sr.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -816,6 +824,7 @@ Partial Public Class RALRANOR
         Dim paymenttype As String = ""
 
         Dim sr As StreamReader = New StreamReader(percorsofile)
+        Try
 
 
         Dim line As String = ""
@@ -900,7 +909,9 @@ Partial Public Class RALRANOR
 
             End If
         Loop Until line Is Nothing
+        Finally
         sr.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If

@@ -345,6 +345,7 @@ Partial Public Class RALRANOR
         Dim Importo As String = ""
 
         Dim objReader As New System.IO.StreamReader(percorsofile)
+        Try
         Dim strNextLine As String = ""
         Do
             strNextLine = objReader.ReadLine()
@@ -422,7 +423,9 @@ Partial Public Class RALRANOR
             End If
         Loop Until strNextLine Is Nothing
 
+        Finally
         objReader.Close()
+        End Try
 
 
         If objConnection.State = ConnectionState.Open Then

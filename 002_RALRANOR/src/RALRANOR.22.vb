@@ -73,6 +73,7 @@ Partial Public Class RALRANOR
                 Try
                     Dim FileNumber As Integer = FreeFile() ' Ottiene il primo file 
                     FileOpen(FileNumber, Application.StartupPath + "\SistemaTS\" + nroProtocollo + ".csv", OpenMode.Input)
+                    Try
 
                     While Not EOF(FileNumber)
                         Dim lineFromFile As String = LineInput(FileNumber).ToString
@@ -92,7 +93,9 @@ Partial Public Class RALRANOR
                         End If
                     End While
 
+                    Finally
                     FileClose(FileNumber) ' Chiude il File
+                    End Try
 
                     ' When no line matches, the result is empty (or separators only). The display
                     ' handlers treat an empty value as no outcome.

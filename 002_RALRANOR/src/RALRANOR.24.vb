@@ -532,6 +532,7 @@ Partial Public Class RALRANOR
 
         'Apro File
         FileOpen(FileNumber, percorsofile, OpenMode.Input)
+        Try
 
         If objConnection.State = ConnectionState.Closed Then
             objConnection.Open()
@@ -568,13 +569,13 @@ Partial Public Class RALRANOR
 
         Loop
 
-
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(FileNumber)
-
+        End Try
 
     End Sub
     ''' <summary>
@@ -595,6 +596,7 @@ Partial Public Class RALRANOR
 
         'Apro File
         FileOpen(FileNumber, percorsofile, OpenMode.Input)
+        Try
 
         If objConnection.State = ConnectionState.Closed Then
             objConnection.Open()
@@ -631,13 +633,13 @@ Partial Public Class RALRANOR
 
         Loop
 
-
+        Finally
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
 
         FileClose(FileNumber)
-
+        End Try
 
     End Sub
 

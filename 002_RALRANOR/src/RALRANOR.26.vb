@@ -35,6 +35,7 @@ Partial Public Class RALRANOR
         StreamReader = New IO.StreamReader(file)
         Dim UnaRigaDelFile As String = "" : Dim UnaRigaDelFile1 As String = ""
         StreamReader1 = New IO.StreamReader(file)
+        Try
         UnaRigaDelFile1 = ""
         'matricola---------------------------------------------
         Do
@@ -105,10 +106,9 @@ Partial Public Class RALRANOR
                     End If
                     If UnaRigaDelFile.Contains("C.F. / P.IVA DEL CLIENTE") Then
                         ' The following line is consumed here, so it is never tested for the other
-                        ' markers. At end of file ReadLine returns Nothing and the Replace call
-                        ' throws.
+                        ' markers. At end of file ReadLine returns Nothing and no code is read.
                         UnaRigaDelFile = StreamReader.ReadLine
-                        cfletto = UnaRigaDelFile.Replace("*", "").Replace(" ", "")
+                        If UnaRigaDelFile IsNot Nothing Then cfletto = UnaRigaDelFile.Replace("*", "").Replace(" ", "")
 
                     End If
 
@@ -132,7 +132,10 @@ Partial Public Class RALRANOR
                 End If ' switchdatiscontrino anormalità
             End If
         Loop Until UnaRigaDelFile Is Nothing
+        Finally
+        StreamReader1.Close()
         StreamReader.Close()
+        End Try
 
         ' ImpFattura is set to 1 only during the invoice pass of the parser further down. Here it
         ' is left at 0.
@@ -259,6 +262,7 @@ Partial Public Class RALRANOR
         Matricola1 = ""
         Dim datoquadra As String = ""
         StreamReader = New IO.StreamReader(file)
+        Try
         Dim UnaRigaDelFile As String = ""
 
         'matricola---------------------------------------------
@@ -319,7 +323,9 @@ Partial Public Class RALRANOR
 
 
         Loop Until UnaRigaDelFile Is Nothing
+        Finally
         StreamReader.Close()
+        End Try
 
         'inizio seconda parte per le matricole
         Matricola1 = Matricola0
@@ -328,6 +334,7 @@ Partial Public Class RALRANOR
 
         switchdatiscontrino = "NO"
         StreamReader1 = New IO.StreamReader(file)
+        Try
 
         Dim UnaRigaDelFile2 As String = ""
         UnaRigaDelFile2 = ""
@@ -379,7 +386,9 @@ Partial Public Class RALRANOR
             End If
 
         Loop Until UnaRigaDelFile2 Is Nothing
+        Finally
         StreamReader1.Close()
+        End Try
 
         ' --- fine de programma
 
@@ -438,6 +447,7 @@ Partial Public Class RALRANOR
         Matricola1 = ""
         Dim datoquadra1 As String = ""
         StreamReader = New IO.StreamReader(file1)
+        Try
         Dim UnaRigaDelFile As String = ""
         UnaRigaDelFile = ""
         Do
@@ -557,7 +567,9 @@ Partial Public Class RALRANOR
                 End If ' switchdatiscontrino anormalità
             End If
         Loop Until UnaRigaDelFile Is Nothing
+        Finally
         StreamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -615,6 +627,7 @@ Partial Public Class RALRANOR
         Matricola1 = ""
         Dim datoquadra1 As String = ""
         StreamReader = New IO.StreamReader(file1)
+        Try
         Dim UnaRigaDelFile As String = ""
         UnaRigaDelFile = ""
         Do
@@ -666,7 +679,9 @@ Partial Public Class RALRANOR
                 End If ' switchdatiscontrino anormalità
             End If
         Loop Until UnaRigaDelFile Is Nothing
+        Finally
         StreamReader.Close()
+        End Try
 
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
@@ -708,6 +723,7 @@ Partial Public Class RALRANOR
         'matricola---------------------------------------------
 
         StreamReader1 = New IO.StreamReader(file1)
+        Try
         UnaRigaDelFile1 = ""
         Do
             UnaRigaDelFile1 = StreamReader1.ReadLine
@@ -786,7 +802,10 @@ Partial Public Class RALRANOR
                 End If ' switchdatiscontrino anormalità
             End If
         Loop Until UnaRigaDelFile Is Nothing
+        Finally
+        StreamReader1.Close()
         StreamReader.Close()
+        End Try
         ' ImpFattura stays 1 until after the invoice pass, even when the user declines it.
         ImpFattura = 1
         'qui importa x avere una copia speculare file--------------------------------------
@@ -802,6 +821,7 @@ Partial Public Class RALRANOR
         If MsgBox("Importare anche eventuali Fatture?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             ContatoreCassaTotale = 0
             StreamReader0 = New IO.StreamReader(file1)
+            Try
             UnaRigaDelFile0 = ""
             Do
                 UnaRigaDelFile0 = StreamReader0.ReadLine
@@ -867,7 +887,9 @@ Partial Public Class RALRANOR
                     End If
                 End If
             Loop Until UnaRigaDelFile0 Is Nothing
+            Finally
             StreamReader0.Close()
+            End Try
         End If
         ' -----------------------------------------------------
         ImpFattura = 0

@@ -108,7 +108,7 @@ Partial Public Class RALRANOR
                         ' The tax code is on the following line. Reading it here consumes that
                         ' line without counting it in contariga.
                         sFileText = objreader.ReadLine
-                        codicecliente = sFileText.Replace("*", "").Replace(" ", "")
+                        If sFileText IsNot Nothing Then codicecliente = sFileText.Replace("*", "").Replace(" ", "")
                     End If
                     ' All five values must be present, in any order within the block. After the
                     ' insert the state is reset and the next "  EURO" header is awaited.

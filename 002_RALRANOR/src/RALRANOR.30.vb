@@ -169,6 +169,7 @@ Partial Public Class RALRANOR
 
         ContatoreCassaTotale = 0
         Dim objReader2 As New System.IO.StreamReader(filedaEstrarre)
+        Try
 
         Contatore2 = 0
         Dim line As String = ""
@@ -262,7 +263,9 @@ Partial Public Class RALRANOR
 
             End If
         Loop While Not line Is Nothing
+        Finally
         objReader2.Close()
+        End Try
 
 
         ' This method does not open the connection; it only closes it if it was left open.
@@ -343,6 +346,7 @@ Partial Public Class RALRANOR
         Dim TotaleScontrino As String = ""        'stringa che contiene il totale dello scontrino
 
         Dim objReader2 As New System.IO.StreamReader(percorsofile)
+        Try
         Dim line2 As String = ""
         Do
             line2 = objReader2.ReadLine()
@@ -355,12 +359,15 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While Not line2 Is Nothing
+        Finally
         objReader2.Close()
+        End Try
 
         ' With no "MATR." line the plate defaults to "2", so receipts can still be stored.
         If Targa = "" Then Targa = "2"
 
         Dim objReader As New System.IO.StreamReader(percorsofile)
+        Try
         Dim line As String = ""
         Do
             line = objReader.ReadLine()
@@ -430,7 +437,9 @@ Partial Public Class RALRANOR
 
             End If
         Loop While Not line Is Nothing
+        Finally
         objReader.Close()
+        End Try
 
         If objConnection.State = System.Data.ConnectionState.Open Then objConnection.Close()
 
@@ -454,6 +463,7 @@ Partial Public Class RALRANOR
         Dim TotaleScontrino As String = ""        'stringa che contiene il totale dello scontrino
 
         Dim objReader2 As New System.IO.StreamReader(percorsofile)
+        Try
         Dim line2 As String = ""
         Do
             line2 = objReader2.ReadLine()
@@ -466,9 +476,12 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While Not line2 Is Nothing
+        Finally
         objReader2.Close()
+        End Try
 
         Dim objReader As New System.IO.StreamReader(percorsofile)
+        Try
         Dim line As String = ""
         Do
             line = objReader.ReadLine()
@@ -529,7 +542,9 @@ Partial Public Class RALRANOR
 
             End If
         Loop While Not line Is Nothing
+        Finally
         objReader.Close()
+        End Try
 
         If objConnection.State = System.Data.ConnectionState.Open Then objConnection.Close()
 

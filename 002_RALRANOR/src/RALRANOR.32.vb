@@ -347,6 +347,7 @@ Partial Public Class RALRANOR
         Dim ReadMatrFile As StreamReader
         '1 - LEGGI LA MATRICOLA DEL DISPOSITIVO 
         ReadMatrFile = New StreamReader(percorsofile)
+        Try
         Dim rigaletta1 As String
         rigaletta1 = ""
         LeggiDispositivoCasella = ""
@@ -361,10 +362,13 @@ Partial Public Class RALRANOR
                 Exit Do
             End If
         Loop Until rigaletta1 Is Nothing
+        Finally
         ReadMatrFile.Close()
+        End Try
 
         '2 - INSERISCI GLI SCONTRINI IN CASSA TEMPORANEA
         ReadMatrFile = New StreamReader(percorsofile)
+        Try
 
 
         RigaLetta = ""
@@ -424,7 +428,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until RigaLetta Is Nothing
+        Finally
         ReadMatrFile.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If

@@ -197,6 +197,7 @@ Partial Public Class RALRANOR
         NumeroScontrino = 0
 
         FileOpen(FileNum, percorsofile, OpenMode.Input)
+        Try
         If objConnection.State = ConnectionState.Closed Then objConnection.Open()
 
         Do Until EOF(FileNum) = True
@@ -230,9 +231,11 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop
+        Finally
         If objConnection.State = ConnectionState.Open Then objConnection.Close()
 
         FileClose(FileNum)
+        End Try
     End Sub
 #End Region
 
@@ -256,6 +259,7 @@ Partial Public Class RALRANOR
 
         LineaControllo = ""
         Dim objReader2 As New System.IO.StreamReader(percorsofile)
+        Try
         Dim linea2 As String = ""
 
         'Legge il contenuto del file e recupera il dispositivo
@@ -286,8 +290,13 @@ Partial Public Class RALRANOR
                 End If
             Loop Until linea2 Is Nothing
         End If
+        Finally
+        objReader.Close()
+        objReader2.Close()
+        End Try
 
         Dim objReader3 As New System.IO.StreamReader(percorsofile)
+        Try
         linea1 = ""
         Do
             linea1 = objReader3.ReadLine()
@@ -352,7 +361,9 @@ Partial Public Class RALRANOR
             End If
         Loop Until linea1 Is Nothing
 
+        Finally
         objReader3.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then objConnection.Close()
 
         'Scontrini Duplicati presenti nel file

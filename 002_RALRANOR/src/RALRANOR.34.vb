@@ -318,6 +318,7 @@ Partial Public Class RALRANOR
 
 
         Dim fileReader33 As New StreamReader(file1)
+        Try
         Dim rigaa As String = ""
 
         Do
@@ -381,20 +382,18 @@ Partial Public Class RALRANOR
                 End If
 
                 If rigaR.Contains("SCONTR. FISCALE N. ") Then
-                    ' The label "SCONTR. FISCALE N. " is 19 characters long, so this takes the
-                    ' four characters that follow it and assumes the label starts in column 0. A
-                    ' line shorter than 23 characters makes Substring throw outside any Try, which
-                    ' ends the import.
-                    scontrinoNum = rigaR.Substring(19, 4).Replace(" ", "")
+                    ' The label "SCONTR. FISCALE N. " is 19 characters long, so this takes up to
+                    ' four characters that follow it and assumes the label starts in column 0.
+                    scontrinoNum = rigaR.Substring(19, Math.Min(4, rigaR.Length - 19)).Replace(" ", "")
 
                 End If
 
                 If rigaR.Contains("C.F. / P.IVA DEL CLIENTE") Then
                     ' The fiscal code is on the line after the label, and reading it here means
                     ' that line is never tested for the other markers. If the label is the file's
-                    ' last line, ReadLine returns Nothing and Replace throws.
+                    ' last line, ReadLine returns Nothing and no code is read.
                     rigaR = readerrawdatafiledeb.ReadLine
-                    codicecliente = rigaR.Replace("*", "").Replace(" ", "")
+                    If rigaR IsNot Nothing Then codicecliente = rigaR.Replace("*", "").Replace(" ", "")
                 End If
 
                 ' All four values must be non-empty and dataletta must be 1 before a receipt is
@@ -417,7 +416,10 @@ Partial Public Class RALRANOR
             End If
 
         Loop Until rigaR Is Nothing
+        Finally
+        fileReader33.Close()
         readerrawdatafiledeb.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -480,6 +482,7 @@ Partial Public Class RALRANOR
 
 
         Dim fileReader33 As New StreamReader(file1)
+        Try
         Dim rigaa As String = ""
 
         Do
@@ -541,7 +544,7 @@ Partial Public Class RALRANOR
 
                 If rigaR.Contains("C.F. / P.IVA DEL CLIENTE") Then
                     rigaR = readerrawdatafiledeb.ReadLine
-                    codicecliente = rigaR.Replace("*", "").Replace(" ", "")
+                    If rigaR IsNot Nothing Then codicecliente = rigaR.Replace("*", "").Replace(" ", "")
                 End If
 
                 If Not scontrinoNum = "" And Not codicecliente = "" And Not numerostazionechiamatadebito = "" And Not ImportoProgress = "" And dataletta = 1 Then
@@ -561,7 +564,10 @@ Partial Public Class RALRANOR
             End If
 
         Loop Until rigaR Is Nothing
+        Finally
+        fileReader33.Close()
         readerrawdatafiledeb.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -624,6 +630,7 @@ Partial Public Class RALRANOR
 
 
         Dim fileReader33 As New StreamReader(file1)
+        Try
         Dim rigaa As String = ""
 
         Do
@@ -672,13 +679,13 @@ Partial Public Class RALRANOR
                 End If
 
                 If rigaR.Contains("SCONTR. FISCALE N. ") Then
-                    scontrinoNum = rigaR.Substring(19, 5).Replace(" ", "")
+                    scontrinoNum = rigaR.Substring(19, Math.Min(5, rigaR.Length - 19)).Replace(" ", "")
 
                 End If
 
                 If rigaR.Contains("C.F. / P.IVA DEL CLIENTE") Then
                     rigaR = readerrawdatafiledeb.ReadLine
-                    codicecliente = rigaR.Replace("*", "").Replace(" ", "")
+                    If rigaR IsNot Nothing Then codicecliente = rigaR.Replace("*", "").Replace(" ", "")
                 End If
 
                 If Not scontrinoNum = "" And Not codicecliente = "" And Not numerostazionechiamatadebito = "" And Not ImportoProgress = "" And dataletta = 1 Then
@@ -701,7 +708,10 @@ Partial Public Class RALRANOR
             End If
 
         Loop Until rigaR Is Nothing
+        Finally
+        fileReader33.Close()
         readerrawdatafiledeb.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If

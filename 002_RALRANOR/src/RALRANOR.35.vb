@@ -172,6 +172,7 @@ Partial Public Class RALRANOR
         ' A second reader scans ahead for the first line with " LK ", so CF is known before any
         ' receipt is parsed. The main reader sr still starts at the top of the file.
         Dim sr2 As New StreamReader(file1)
+        Try
         Dim line2 As String = ""
         Do
             line2 = sr2.ReadLine()
@@ -226,10 +227,10 @@ Partial Public Class RALRANOR
                     End If
                     If line.Contains("C.F. / P.IVA DEL CLIENTE") Then
                         ' The tax code is on the line after the label. This ReadLine consumes that
-                        ' line, so it is not checked for any other marker. The label must not be
-                        ' the last line of the file.
+                        ' line, so it is not checked for any other marker. After a label on the last
+                        ' line no code is read.
                         line = sr.ReadLine()
-                        CodFis = line.Replace("*", "").Replace(" ", "")
+                        If line IsNot Nothing Then CodFis = line.Replace("*", "").Replace(" ", "")
                     End If
                     ' dataletta = 1 is required, so a receipt is inserted only after a date on it
                     ' has parsed.
@@ -256,7 +257,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until line Is Nothing
 
+        Finally
+        sr2.Close()
         sr.Close()
+        End Try
 
 
         If Not objConnection.State = ConnectionState.Open Then
@@ -298,6 +302,7 @@ Partial Public Class RALRANOR
         Dim line As String = ""
 
         Dim sr2 As New StreamReader(file1)
+        Try
         Dim line2 As String = ""
         Do
             line2 = sr2.ReadLine()
@@ -375,7 +380,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until line Is Nothing
 
+        Finally
+        sr2.Close()
         sr.Close()
+        End Try
 
 
         If Not objConnection.State = ConnectionState.Open Then
@@ -415,6 +423,7 @@ Partial Public Class RALRANOR
         Dim line As String = ""
 
         Dim sr2 As New StreamReader(file1)
+        Try
         Dim line2 As String = ""
         Do
             line2 = sr2.ReadLine()
@@ -465,7 +474,7 @@ Partial Public Class RALRANOR
                     End If
                     If line.Contains("C.F. / P.IVA DEL CLIENTE") Then
                         line = sr.ReadLine()
-                        CodFis = line.Replace("*", "").Replace(" ", "")
+                        If line IsNot Nothing Then CodFis = line.Replace("*", "").Replace(" ", "")
                     End If
                     If Reg <> "" And CodFis <> "" And CF <> "" And stringarangenta <> "" And dataletta = 1 Then
                         InserisciScontrinodaFile(CodFis.ToUpper, Reg, CF, stringarangenta, Data)
@@ -488,7 +497,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until line Is Nothing
 
+        Finally
+        sr2.Close()
         sr.Close()
+        End Try
 
 
         If Not objConnection.State = ConnectionState.Open Then
@@ -591,6 +603,7 @@ Partial Public Class RALRANOR
         Dim line As String = ""
 
         Dim sr2 As New StreamReader(percorsofile)
+        Try
         Dim line2 As String = ""
         Do
             line2 = sr2.ReadLine()
@@ -654,7 +667,10 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until line Is Nothing
+        Finally
+        sr2.Close()
         sr.Close()
+        End Try
         If Not objConnection.State = ConnectionState.Open Then
         Else
             objConnection.Close()
@@ -685,6 +701,7 @@ Partial Public Class RALRANOR
         Data = Date.Today
         CF = ""
         Dim sr As New StreamReader(file)
+        Try
         Dim line As String = ""
 
         Do
@@ -750,7 +767,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until line Is Nothing
+        Finally
         sr.Close()
+        End Try
         If Not objConnection.State = ConnectionState.Open Then
         Else
             objConnection.Close()

@@ -421,7 +421,7 @@ Partial Public Class RALRANOR
                         LineFromFile = streamReader.ReadLine
                         ' The CF is on the next line, with asterisks and spaces removed. The
                         ' consumed line is not checked for headers.
-                        CF = LineFromFile.Replace("*", "").Replace(" ", "")
+                        If LineFromFile IsNot Nothing Then CF = LineFromFile.Replace("*", "").Replace(" ", "")
                     End If
 
                     If LineFromFile.Contains("        TN ") = True Then
@@ -502,6 +502,7 @@ Partial Public Class RALRANOR
 
         Dim LineFromFile As String
         Dim streamReader As New StreamReader(file1)
+        Try
 
         LineFromFile = ""
 
@@ -578,8 +579,10 @@ Partial Public Class RALRANOR
             End If
         Loop Until LineFromFile Is Nothing
 
+        Finally
         'Chiude il file aperto
         streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If

@@ -19,6 +19,7 @@ Partial Public Class RALRANOR
         Dim Datascontrino As Date = Date.Today
 
         Dim objReader As New System.IO.StreamReader(percorsofile)
+        Try
         Dim strNextLine As String = ""
         Do
             strNextLine = objReader.ReadLine()
@@ -50,7 +51,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until strNextLine Is Nothing
+        Finally
         objReader.Close()
+        End Try
 
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
@@ -80,6 +83,7 @@ Partial Public Class RALRANOR
         Dim TotaleScontrino As String = ""
 
         Dim objReader2 As New System.IO.StreamReader(percorsofile)
+        Try
         Dim line2 As String = ""
         Do
             line2 = objReader2.ReadLine()
@@ -91,9 +95,12 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While Not line2 Is Nothing
+        Finally
         objReader2.Close()
+        End Try
 
         Dim objReader As New System.IO.StreamReader(percorsofile)
+        Try
         Dim line As String = ""
         Do
             line = objReader.ReadLine()
@@ -138,7 +145,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While Not line Is Nothing
+        Finally
         objReader.Close()
+        End Try
 
         If objConnection.State = System.Data.ConnectionState.Open Then objConnection.Close()
 
@@ -171,6 +180,7 @@ Partial Public Class RALRANOR
         Dim LineFromFile As String = ""
 
         Dim streamReaderVerifica As New System.IO.StreamReader(file1)
+        Try
         Do
             LineFromFile = streamReaderVerifica.ReadLine
             If LineFromFile IsNot Nothing AndAlso LineFromFile.Replace(" ", "").Contains("MATR.") Then
@@ -179,9 +189,12 @@ Partial Public Class RALRANOR
                 Exit Do
             End If
         Loop Until LineFromFile Is Nothing
+        Finally
         streamReaderVerifica.Close()
+        End Try
 
         Dim streamReader As New System.IO.StreamReader(file1)
+        Try
         Do
             LineFromFile = streamReader.ReadLine
             If LineFromFile IsNot Nothing Then
@@ -227,7 +240,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until LineFromFile Is Nothing
+        Finally
         streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -271,6 +286,7 @@ Partial Public Class RALRANOR
         Dim tovalore As String = "NO"
         Dim Scontrino As String = ""
         Dim reader As New System.IO.StreamReader(file)
+        Try
         Do
             Scontrino = reader.ReadLine()
             If Scontrino IsNot Nothing Then
@@ -312,7 +328,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While (Scontrino IsNot Nothing)
+        Finally
         reader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -343,6 +361,7 @@ Partial Public Class RALRANOR
 
         ImpFattura = 1
         Dim StreamReader0 As New System.IO.StreamReader(file1)
+        Try
         Do
             UnaRigaDelFile0 = StreamReader0.ReadLine
             If UnaRigaDelFile0 IsNot Nothing Then
@@ -382,7 +401,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until UnaRigaDelFile0 Is Nothing
+        Finally
         StreamReader0.Close()
+        End Try
         ImpFattura = 0
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
@@ -439,6 +460,7 @@ Partial Public Class RALRANOR
         Dim tovalore As String = "NO"
         Dim Scontrino As String = ""
         Dim reader As New System.IO.StreamReader(Application.StartupPath & "\TILLTemp.txt")
+        Try
         Do
             Scontrino = reader.ReadLine()
             If Scontrino IsNot Nothing Then
@@ -480,7 +502,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While (Scontrino IsNot Nothing)
+        Finally
         reader.Close()
+        End Try
         System.IO.File.Delete(Application.StartupPath & "\TILLTemp.txt")
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
@@ -511,6 +535,7 @@ Partial Public Class RALRANOR
         Dim line As String = ""
 
         Dim sr1 As New System.IO.StreamReader(file1)
+        Try
         Do
             line = sr1.ReadLine()
             If Not line Is Nothing AndAlso line.Contains("IDT ") Then
@@ -519,9 +544,12 @@ Partial Public Class RALRANOR
                 Exit Do
             End If
         Loop Until line Is Nothing
+        Finally
         sr1.Close()
+        End Try
 
         Dim sr As New System.IO.StreamReader(file1)
+        Try
         Do
             line = sr.ReadLine()
             If Not line Is Nothing Then
@@ -556,7 +584,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until line Is Nothing
+        Finally
         sr.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If

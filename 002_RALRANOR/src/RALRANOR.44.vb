@@ -300,6 +300,7 @@ Partial Public Class RALRANOR
         Dim line As String = ""
 
         Dim sr2 As New System.IO.StreamReader(percorsofile)
+        Try
         Do
             line = sr2.ReadLine()
             If Not line Is Nothing AndAlso line.Contains(" MX ") Then
@@ -308,9 +309,12 @@ Partial Public Class RALRANOR
                 Exit Do
             End If
         Loop Until line Is Nothing
+        Finally
         sr2.Close()
+        End Try
 
         Dim sr As New System.IO.StreamReader(percorsofile)
+        Try
         Do
             line = sr.ReadLine()
             If Not line Is Nothing Then
@@ -344,7 +348,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until line Is Nothing
+        Finally
         sr.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -373,6 +379,7 @@ Partial Public Class RALRANOR
         Dim LineFromFile As String = ""
 
         Dim streamReader As New System.IO.StreamReader(file1)
+        Try
         Do
             LineFromFile = streamReader.ReadLine
             If LineFromFile IsNot Nothing Then
@@ -396,7 +403,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until LineFromFile Is Nothing
+        Finally
         streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -425,6 +434,7 @@ Partial Public Class RALRANOR
         Dim Totale As String = ""
         Dim LineFromFile As String = ""
         Dim streamReader As New System.IO.StreamReader(file1)
+        Try
         Do
             LineFromFile = streamReader.ReadLine
             If LineFromFile Is Nothing = False Then
@@ -470,7 +480,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until LineFromFile Is Nothing
+        Finally
         streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -504,6 +516,7 @@ Partial Public Class RALRANOR
         Dim strDispositivo As String = ""
 
         Dim lettore2 As New System.IO.StreamReader(percorsofile)
+        Try
         Do
             stringa1 = lettore2.ReadLine()
             If stringa1 IsNot Nothing AndAlso stringa1.Contains("MATR.") Then
@@ -512,9 +525,12 @@ Partial Public Class RALRANOR
                 Exit Do
             End If
         Loop Until stringa1 Is Nothing
+        Finally
         lettore2.Close()
+        End Try
 
         Dim lettore1 As New System.IO.StreamReader(percorsofile)
+        Try
         Do
             stringa1 = lettore1.ReadLine()
             If stringa1 IsNot Nothing Then
@@ -557,7 +573,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until stringa1 Is Nothing
+        Finally
         lettore1.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -589,6 +607,7 @@ Partial Public Class RALRANOR
         Dim LineFromFile As String = ""
 
         Dim streamReaderVerifica As New System.IO.StreamReader(file)
+        Try
         Do
             LineFromFile = streamReaderVerifica.ReadLine
             If LineFromFile Is Nothing = False Then
@@ -598,9 +617,12 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until LineFromFile Is Nothing
+        Finally
         streamReaderVerifica.Close()
+        End Try
 
         Dim streamReader As New System.IO.StreamReader(file)
+        Try
         Do
             LineFromFile = streamReader.ReadLine
             If LineFromFile Is Nothing = False Then
@@ -637,7 +659,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop Until LineFromFile Is Nothing
+        Finally
         streamReader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
@@ -670,6 +694,7 @@ Partial Public Class RALRANOR
 
         Dim FF As Integer = FreeFile()
         FileOpen(FF, percorsofile, OpenMode.Input)
+        Try
         While Not (EOF(FF))
             Dim linea As String = LineInput(FF).ToString
             Dim words() As String
@@ -698,7 +723,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         End While
+        Finally
         FileClose(FF)
+        End Try
 
         For Each Chiave As String In Scontrini
             Dim Chiusura As String = Chiave.Split("|")(0)

@@ -39,6 +39,7 @@ Partial Public Class RALRANOR
         ' keep at least three characters once the tag and spaces are removed; "MATR. AB 123" gives
         ' "123".
         reader2 = New StreamReader(file)
+        Try
         stringa = ""
         Do
             stringa = reader2.ReadLine()
@@ -108,7 +109,10 @@ Partial Public Class RALRANOR
             End If
         Loop While (scontrino IsNot Nothing)
 
+        Finally
+        reader2.Close()
         reader.Close()
+        End Try
         ' InserisciScontrinodaFile opens the connection as needed, and it is closed once here
         ' after the whole file.
         If objConnection.State = ConnectionState.Open Then
@@ -145,6 +149,7 @@ Partial Public Class RALRANOR
         CodDIs = ""
         Dim Scontrino As String
         reader = New StreamReader(file)
+        Try
         trovadatotot = ""
         Scontrino = ""
         Do
@@ -197,7 +202,9 @@ Partial Public Class RALRANOR
                 End If
             End If
         Loop While (Scontrino IsNot Nothing)
+        Finally
         reader.Close()
+        End Try
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
