@@ -40,6 +40,25 @@ Public Class AggiornamentiTests
         AttendiChe(Function() File.Exists(avvio), "programma di assistenza avviato")
     End Sub
 
+    ''' <summary>
+    ''' All'avvio, con il programma di aggiornamento e lo schema non scaricabili (il sostituto
+    ''' risponde 404), restano quelli scaricati prima.
+    ''' </summary>
+    Public Sub AvvioSenzaDownloadTieneProgrammaESchema()
+        NuovoForm()
+        Pulisci()
+        Dim bin = Path.GetDirectoryName(Path.GetDirectoryName(FileVersione()))
+        Dim pubblicati = {Path.Combine(bin, "programmi", "TORVALIOAggiornamentiRALRANOR.exe"), Path.Combine(bin, "schema.xsd")}
+        For Each p In pubblicati : File.Move(p, p & ".via") : Next
+        Try
+            NuovoForm()
+        Finally
+            For Each p In pubblicati : File.Move(p & ".via", p) : Next
+        End Try
+        Verifica(File.Exists(Path.Combine(Application.StartupPath, "TORVALIOAggiornamentiRALRANOR.exe")), "programma di aggiornamento tenuto")
+        Verifica(File.Exists(Path.Combine(Application.StartupPath, "schema.xsd")), "schema tenuto")
+    End Sub
+
     ''' <summary>All'avvio (AssistenzaRemota) un numero di assistenza pubblicato più alto di quello del database.</summary>
     Public Sub AvvioScaricaLAssistenzaNuova()
         Dim programma = Path.Combine(Application.StartupPath, "TORVALIOAssistenza.exe")

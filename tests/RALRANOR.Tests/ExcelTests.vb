@@ -16,7 +16,8 @@ Public Class ExcelTests
         Dim foglio = Path.Combine(Cartella(), "fatture.xls")
         ScriviXls(foglio, {New Object() {"NumeroDocumento", "DataDocumento", "Importo", "Nominativo", "CodiceFiscale"},
                            New Object() {"F1", #3/5/2024#, 12.5, "Mario Rossi", CF1},
-                           New Object() {"F2", "15/03/2024", "100,00", "Matteo Moretti", CF2}})
+                           New Object() {"F2", "15/03/2024", "100,00", "Matteo Moretti", CF2},
+                           New Object() {"Totale", "", 112.5}})
         Campo(f, "CheckBox18").Checked = True
         Importa(f, foglio)
         Verifica(Messaggi.Any(Function(m) m.StartsWith("Totale Fatture Inserite  : 2")), "riepilogo: " & String.Join(" | ", Messaggi))
@@ -78,7 +79,7 @@ Public Class ExcelTests
     End Sub
 
     ' Il form, con la cartella di uscita svuotata e scelta in FolderBrowserDialog2 (il dialogo viene
-    ' chiuso con Annulla e tiene la cartella), e le tabelle di destinazione vuote.
+    ' confermato sulla cartella), e le tabelle di destinazione vuote.
     Private Function Prepara() As Object
         If Chiusore Is Nothing Then
             Chiusore = New Timer With {.Interval = 50}
@@ -164,11 +165,11 @@ Public Class ExcelTests
         End Using
     End Sub
 
-    ' Chiude con Annulla i dialoghi di scelta cartella: SelectedPath resta quello impostato.
+    ' Conferma (OK) i dialoghi di scelta cartella sul SelectedPath impostato.
     Private Shared Sub Chiusore_Tick(sender As Object, e As EventArgs) Handles Chiusore.Tick
         For Each finestra As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Dim nome = finestra.GetType().Name
-            If nome = "DialogForm" Then finestra.DialogResult = DialogResult.Cancel
+            If nome = "DialogForm" Then finestra.AcceptButton.PerformClick()
         Next
     End Sub
 End Class

@@ -71,6 +71,15 @@ Public Class ImportModelliATests
             "<dataPagamento>2025-03-05</dataPagamento><flagOperazione>I</flagOperazione><cfCittadino>" & CF & "</cfCittadino>", _
             "<voceSpesa><tipoSpesa>AD</tipoSpesa><importo>12.50</importo></voceSpesa></documentoSpesa>", _
             "</precompilata>"}, "42|123|12,50")
+        ' Due voci di spesa nello stesso documento: il totale è la loro somma.
+        Importa("RadioButton26", ".xml", {"<precompilata>", _
+            "<proprietario><cfProprietario>" & CF & "</cfProprietario></proprietario>", _
+            "<documentoSpesa><idSpesa><pIva>12345678901</pIva><dataEmissione>2025-03-05</dataEmissione>", _
+            "<numDocumentoFiscale><dispositivo>123</dispositivo><numDocumento>42</numDocumento></numDocumentoFiscale></idSpesa>", _
+            "<dataPagamento>2025-03-05</dataPagamento><flagOperazione>I</flagOperazione><cfCittadino>" & CF & "</cfCittadino>", _
+            "<voceSpesa><tipoSpesa>AD</tipoSpesa><importo>12.50</importo></voceSpesa>", _
+            "<voceSpesa><tipoSpesa>AA</tipoSpesa><importo>7.50</importo></voceSpesa></documentoSpesa>", _
+            "</precompilata>"}, "42|123|20,00")
     End Sub
 
     Public Sub KUBEF()
@@ -109,6 +118,15 @@ Public Class ImportModelliATests
             "C.F. / P.IVA DEL CLIENTE", _
             "    " & CF, _
             "TOTALE  12,50"}, "42|123|12,50")
+        ' Un numero di scontrino di due cifre, a fine riga.
+        Importa("RadioButton31", ".txt", {"     DITRON  DK 72000123", _
+            Space(20) & "EURO", _
+            "OPER. 1", _
+            "SCONTR. FISCALE N. 42", _
+            "05-03-2025 10:30", _
+            "C.F. / P.IVA DEL CLIENTE", _
+            "    " & CF, _
+            "TOTALE  12,50"}, "42|123|12,50")
     End Sub
 
     Public Sub Nettuna300()
@@ -121,6 +139,8 @@ Public Class ImportModelliATests
         Dim record = {Space(20) & "EURO", "C.F. " & CF, "TOTALE lmn        12,50", "NR. 0042 05/03/25 10:30", "*** RCH HONDA   123"}
         Importa("RadioButton34", ".txt", {"RCH HONDA OP# 01".PadRight(48), _
             String.Concat(record.Select(Function(r) r.PadRight(24) & " "))}, "42|123|12,50")
+        ' Tutto il file su una sola riga.
+        Importa("RadioButton34", ".txt", {String.Concat({"RCH HONDA OP# 01"}.Concat(record).Select(Function(r) r.PadRight(24) & " "))}, "42|123|12,50")
     End Sub
 
     ''' <summary>WINCOR NIXDORF: testo esportato dall'ODT, con i campi su righe da spezzare.</summary>

@@ -8,12 +8,12 @@
 Public Class ImportTests
     Protected Const CF As String = "RSSMRA80A01H501U"
 
-    ''' <summary>Sfoglia (Button22) sul file indicato; la finestra di scelta viene chiusa subito e lascia il percorso.</summary>
+    ''' <summary>Sfoglia (Button22) sul file indicato; la finestra di scelta viene confermata (Apri) sul percorso.</summary>
     Protected Sub Scegli(f As Object, percorso As String)
         Dim dialoghi As New Timer With {.Interval = 50}
         AddHandler dialoghi.Tick, Sub()
                                       For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.GetType().Name = "DialogForm").ToList()
-                                          d.DialogResult = DialogResult.Cancel
+                                          d.AcceptButton.PerformClick()
                                       Next
                                   End Sub
         dialoghi.Start()
@@ -157,11 +157,14 @@ Public Class ImportTests
     End Sub
 
     Public Sub HondaRCHR()
-        Importa("RadioButton80", ".txt", {Space(20) & "EURO", _
+        Dim righe = {Space(20) & "EURO", _
             "C.F. " & CF, _
             "TOTALE lmn 12,50", _
             "SF.0042  05/03/25 10:30", _
-            "*** RCH HONDA   123"}, "42|123|12,50")
+            "*** RCH HONDA   123"}
+        Importa("RadioButton80", ".txt", righe, "42|123|12,50")
+        ' L'esportazione senza a capo: record di 24 caratteri, ognuno seguito da un separatore.
+        Importa("RadioButton80", ".txt", {String.Concat(righe.Select(Function(r) r.PadRight(24) & " "))}, "42|123|12,50")
     End Sub
 
     Public Sub MicrelecM110()

@@ -53,7 +53,7 @@ Public Class InoltroTests
         AttendiChe(Function() Messaggi.Any(Function(m) m.StartsWith("Invio Terminato!")) AndAlso Not Campo(f, "BackgroundWorker2").IsBusy, "invio di tutti: " & String.Join(" | ", Messaggi))
     End Sub
 
-    ''' <summary>Cartella delle ricevute, vuota, scelta in FolderBrowserDialog2 (il dialogo si chiude con Annulla).</summary>
+    ''' <summary>Cartella delle ricevute, vuota, scelta in FolderBrowserDialog2 (il dialogo viene confermato).</summary>
     Private Function Cartella(f As Object) As String
         Dim percorso = Path.Combine(Path.GetTempPath(), "ricevute_inoltro")
         If Directory.Exists(percorso) Then Directory.Delete(percorso, True)
@@ -69,7 +69,7 @@ Public Class InoltroTests
     Private Sub Chiusore_Tick(sender As Object, e As EventArgs) Handles Chiusore.Tick
         For Each finestra As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Dim nome = finestra.GetType().Name
-            If nome = "DialogForm" Then finestra.DialogResult = DialogResult.Cancel
+            If nome = "DialogForm" Then finestra.AcceptButton.PerformClick()
         Next
     End Sub
 

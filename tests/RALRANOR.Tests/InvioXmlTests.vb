@@ -145,7 +145,7 @@ Public Class InvioXmlTests
     Private Shared Sub Chiusore_Tick(sender As Object, e As EventArgs) Handles Chiusore.Tick
         For Each finestra As Form In Application.OpenForms.Cast(Of Form)().ToList()
             Dim nome = finestra.GetType().Name
-            If nome = "DialogForm" Then finestra.DialogResult = DialogResult.Cancel
+            If nome = "DialogForm" Then finestra.AcceptButton.PerformClick()
         Next
     End Sub
 End Class

@@ -1,8 +1,7 @@
 ''' <summary>
 ''' Scheda Utility (issue 16): unire i file di una cartella (Panel45), dividere un XML (Panel48),
 ''' stampare i moduli (Panel44) sulla coda PDF di stubs/Stampante (i PDF vanno in ~/PDF).
-''' Le finestre di scelta vengono chiuse con Annulla e tengono il percorso impostato, che il codice
-''' legge comunque; l'anteprima di stampa viene chiusa e il documento che mostrava stampato.
+''' Le finestre di scelta vengono confermate (OK) sul percorso impostato; l'anteprima di stampa viene chiusa e il documento che mostrava stampato.
 ''' </summary>
 Public Class UtilityTests
     Private Shared WithEvents Chiusore As Timer
@@ -53,7 +52,7 @@ Public Class UtilityTests
     End Sub
 
     ''' <summary>
-    ''' Opzioni di Stampa (Button54, chiusa con Annulla) prende la stampante predefinita; i due
+    ''' Opzioni di Stampa (Button54, confermata) prende la stampante predefinita; i due
     ''' modelli di Button53 e il modulo di Button55, stampati dal pulsante dell'anteprima, diventano tre PDF.
     ''' </summary>
     Public Sub StampaModuli()
@@ -86,10 +85,10 @@ Public Class UtilityTests
         Return Path.Combine(Path.GetTempPath(), "utility16")
     End Function
 
-    ' Chiude con Annulla le finestre di scelta e stampa dall'anteprima.
+    ' Conferma le finestre di scelta e stampa dall'anteprima.
     Private Shared Sub Chiusore_Tick(sender As Object, e As EventArgs) Handles Chiusore.Tick
         For Each d In Application.OpenForms.Cast(Of Form)().ToList()
-            If d.GetType().Name = "DialogForm" Then d.DialogResult = DialogResult.Cancel
+            If d.GetType().Name = "DialogForm" Then d.AcceptButton.PerformClick()
             If d.GetType().Name = "PrintPreviewDialog" Then CType(d.Controls("Stampa"), Button).PerformClick()
         Next
     End Sub
