@@ -254,7 +254,7 @@ Partial Public Class RALRANOR
         End If
 
         ' Each line is split on tab when it contains one, otherwise on "|". Field 0 is the printed
-        ' text, 1 and 2 the line and receipt numbers, 3 and 4 date and time, 5 the closure number.
+        ' text, 1 and 2 the receipt and line numbers, 3 and 4 date and time, 5 the closure number.
         While Not (EOF(FF))
             Dim linea As String = LineInput(FF).ToString
 
@@ -270,8 +270,8 @@ Partial Public Class RALRANOR
                 If IsNumeric(words(1)) And IsNumeric(words(2)) And IsNumeric(words(5)) Then
 
                     NomeCassa = words(0)
-                    NumeroBattuta = words(1)
-                    NumeroScontrino = words(2)
+                    NumeroScontrino = words(1)
+                    NumeroBattuta = words(2)
                     Data = words(3)
                     Ora = words(4)
                     NumCassa = words(5)
@@ -305,8 +305,8 @@ Partial Public Class RALRANOR
                             & "VALUES (?,?,?,?,?,?)"
                         Dim cmdInviaSchedaCassa As New OleDbCommand(sqlaggiorna, objConnection)
                         cmdInviaSchedaCassa.Parameters.AddWithValue("@Battuta", NomeCassa)
-                        cmdInviaSchedaCassa.Parameters.AddWithValue("@NumeroScontrino", NumeroBattuta)
-                        cmdInviaSchedaCassa.Parameters.AddWithValue("@NumeroBattuta", NumeroScontrino)
+                        cmdInviaSchedaCassa.Parameters.AddWithValue("@NumeroScontrino", NumeroScontrino)
+                        cmdInviaSchedaCassa.Parameters.AddWithValue("@NumeroBattuta", NumeroBattuta)
                         ' Only the date part is stored in Data. The time is kept in Ora.
                         cmdInviaSchedaCassa.Parameters.Add("@Data", OleDbType.Date).Value = Data.Date
                         cmdInviaSchedaCassa.Parameters.Add("@Ora", OleDbType.Date).Value = Ora
@@ -357,11 +357,11 @@ Partial Public Class RALRANOR
             ' day depends on the day. The name therefore follows yyyyMMddHHmmss; month 3, day 7 at
             ' 9:05:02 gives ...0307090502.
             If Date.Today.Month < 10 Then
-                GiornoString = "0"
+                MeseString = "0"
             End If
 
             If Date.Today.Day < 10 Then
-                MeseString = "0"
+                GiornoString = "0"
             End If
 
             If Date.Now.Hour < 10 Then
@@ -378,7 +378,7 @@ Partial Public Class RALRANOR
 
             ' Copies without overwrite. If a file with the same name already exists, the copy
             ' throws and the failure message is shown.
-            System.IO.File.Copy(Application.StartupPath & "\Database.mdb", PercorsoEsportazione & "\Database_" & Date.Today.Year & GiornoString & Date.Today.Month & MeseString & Date.Today.Day & OraString & Date.Now.Hour & MinutoString & Date.Now.Minute & SecondoString & Date.Now.Second & ".mdb")
+            System.IO.File.Copy(Application.StartupPath & "\Database.mdb", PercorsoEsportazione & "\Database_" & Date.Today.Year & MeseString & Date.Today.Month & GiornoString & Date.Today.Day & OraString & Date.Now.Hour & MinutoString & Date.Now.Minute & SecondoString & Date.Now.Second & ".mdb")
             MsgBox("Database Esportato.", MsgBoxStyle.Information)
         Catch ex As Exception
             MsgBox("Database NON Esportato.", MsgBoxStyle.Information)
@@ -475,11 +475,11 @@ Partial Public Class RALRANOR
             Dim SecondoString As String = ""
 
             If Date.Today.Month < 10 Then
-                GiornoString = "0"
+                MeseString = "0"
             End If
 
             If Date.Today.Day < 10 Then
-                MeseString = "0"
+                GiornoString = "0"
             End If
 
             If Date.Now.Hour < 10 Then
@@ -497,7 +497,7 @@ Partial Public Class RALRANOR
             ' The current database is first copied under a timestamped name in the program folder,
             ' then overwritten by the selected file. The backup must come first so the replaced
             ' data can still be recovered.
-            System.IO.File.Copy(Application.StartupPath & "\Database.mdb", Application.StartupPath & "\Database_" & Date.Today.Year & GiornoString & Date.Today.Month & MeseString & Date.Today.Day & OraString & Date.Now.Hour & MinutoString & Date.Now.Minute & SecondoString & Date.Now.Second & ".mdb", True)
+            System.IO.File.Copy(Application.StartupPath & "\Database.mdb", Application.StartupPath & "\Database_" & Date.Today.Year & MeseString & Date.Today.Month & GiornoString & Date.Today.Day & OraString & Date.Now.Hour & MinutoString & Date.Now.Minute & SecondoString & Date.Now.Second & ".mdb", True)
             System.IO.File.Copy(TextBox62.Text, Application.StartupPath & "\Database.mdb", True)
 
             ' The fields the check box labels read are set after these reload calls, so the labels

@@ -274,24 +274,23 @@ Partial Public Class RALRANOR
                 If excelworkbooks IsNot Nothing Then excelworkbooks.close()
                 excelapp.quit()
             End Try
-            Dim NumeroDocumentoStringa, MeseStringa, GiornoString, MinutiStringa, SecondiStringa As String
-            NumeroDocumentoStringa = ""
+            Dim MeseStringa, GiornoString, OraStringa, MinutiStringa, SecondiStringa As String
             MeseStringa = ""
             GiornoString = ""
+            OraStringa = ""
             MinutiStringa = ""
             SecondiStringa = ""
 
             ' These pad month, day, hour, minute and second to two digits, so the name reads year,
-            ' month, day, hour, minute, second. The variable names do not match the parts they
-            ' pad.
+            ' month, day, hour, minute, second.
             If Today.Month < 10 Then
-                NumeroDocumentoStringa = "0"
-            End If
-            If Today.Day < 10 Then
                 MeseStringa = "0"
             End If
-            If Now.Hour < 10 Then
+            If Today.Day < 10 Then
                 GiornoString = "0"
+            End If
+            If Now.Hour < 10 Then
+                OraStringa = "0"
             End If
             If Now.Minute < 10 Then
                 MinutiStringa = "0"
@@ -302,7 +301,7 @@ Partial Public Class RALRANOR
 
 
             ' The content is tab-separated text even though the extension is .xls.
-            FileToWrite = FolderBrowserDialog2.SelectedPath & "\FileXLS_" & Today.Year & NumeroDocumentoStringa & Today.Month & MeseStringa & Today.Day & GiornoString & Now.Hour & MinutiStringa & Now.Minute & SecondiStringa & Now.Second & ".xls"
+            FileToWrite = FolderBrowserDialog2.SelectedPath & "\FileXLS_" & Today.Year & MeseStringa & Today.Month & GiornoString & Today.Day & OraStringa & Now.Hour & MinutiStringa & Now.Minute & SecondiStringa & Now.Second & ".xls"
             ' AppendAllText adds to an existing file of the same name. Names differ only by the
             ' second.
             File.AppendAllText(FileToWrite, Coda)
@@ -312,7 +311,7 @@ Partial Public Class RALRANOR
                 Dim FileToWriteProblemi As String
                 ' The error file uses the same timestamp as the data file, so the two can be
                 ' paired.
-                FileToWriteProblemi = FolderBrowserDialog2.SelectedPath & "\FileXLS_Errori_" & Today.Year & NumeroDocumentoStringa & Today.Month & MeseStringa & Today.Day & GiornoString & Now.Hour & MinutiStringa & Now.Minute & SecondiStringa & Now.Second & ".txt"
+                FileToWriteProblemi = FolderBrowserDialog2.SelectedPath & "\FileXLS_Errori_" & Today.Year & MeseStringa & Today.Month & GiornoString & Today.Day & OraStringa & Now.Hour & MinutiStringa & Now.Minute & SecondiStringa & Now.Second & ".txt"
                 MsgBox("Attenzione ci sono stati dei problemi nell'impostazione." & vbNewLine & "I dettagli sono salvati nel file : " & FileToWriteProblemi, MsgBoxStyle.Exclamation)
                 File.AppendAllText(FileToWriteProblemi, RigheProblematiche)
             End If

@@ -255,14 +255,14 @@ Partial Public Class RALRANOR
             For i = 0 To DataGridView6.RowCount - 1
                 Codice = DataGridView6(1, i).Value.ToString
                 DataDocumento = DataGridView6(2, i).Value.ToString
-                Dispositivo = DataGridView6(3, i).Value.ToString
-                NumDocumento = DataGridView6(4, i).Value.ToString
+                NumDocumento = DataGridView6(3, i).Value.ToString
+                Dispositivo = DataGridView6(4, i).Value.ToString
                 Totale = DataGridView6(5, i).Value.ToString
                 Data = DataGridView6(6, i).Value.ToString
                 Percorso = DataGridView6(7, i).Value.ToString
-                Esito = "." & DataGridView6(8, i).Value.ToString
-                ProtocolloRALRANOR = DataGridView6(9, i).Value.ToString
-                MyString = MyString & " " & Codice & vbTab & DataDocumento & vbTab & Dispositivo & vbTab & NumDocumento & vbTab & ControlloDecimali(Totale) & vbTab & Data & vbTab & Percorso & vbTab & Esito & vbTab & ProtocolloRALRANOR & vbCrLf
+                ProtocolloRALRANOR = "." & DataGridView6(8, i).Value.ToString
+                Esito = DataGridView6(9, i).Value.ToString
+                MyString = MyString & " " & Codice & vbTab & DataDocumento & vbTab & NumDocumento & vbTab & Dispositivo & vbTab & ControlloDecimali(Totale) & vbTab & Data & vbTab & Percorso & vbTab & ProtocolloRALRANOR & vbTab & Esito & vbCrLf
             Next
 
             Dim Mese As String = ""
