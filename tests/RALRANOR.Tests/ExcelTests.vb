@@ -1,7 +1,7 @@
 Imports NPOI.SS.UserModel
 
 ''' <summary>
-''' I lavori che aprono fogli di calcolo attraverso "Excel.Application" (issue 15): le importazioni
+''' I lavori che aprono fogli di calcolo attraverso "Excel.Application": le importazioni
 ''' da xls, i convertitori della scheda Utility (Panel34) e l'esportazione dell'elenco.
 ''' I fogli li scrive il test, con NPOI o come testo separato da tabulazioni.
 ''' </summary>

@@ -1,5 +1,5 @@
 ''' <summary>
-''' I lavori che usano i membri di aiuto (issue 5): lo scontrino ricostruito da un XML inviato,
+''' I lavori che usano i membri di aiuto: lo scontrino ricostruito da un XML inviato,
 ''' il controllo di un file XML scelto nella cartella, il controllo del codice fiscale.
 ''' </summary>
 Public Class HelpersTests

@@ -1,5 +1,5 @@
 ''' <summary>
-''' TabPage8 "Invio e Visualizza XML" (issue 14): invio di un file XML (TabPage9) o di una cartella
+''' TabPage8 "Invio e Visualizza XML": invio di un file XML (TabPage9) o di una cartella
 ''' (TabPage17) al sostituto del Sistema TS, elenco degli invii in InvioDaXML (TabPage10).
 ''' Richiede stubs/SistemaTS in esecuzione. I file sono l'XML che il programma scrive in TabPage2.
 ''' </summary>

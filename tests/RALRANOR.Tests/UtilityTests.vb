@@ -1,5 +1,5 @@
 ''' <summary>
-''' Scheda Utility (issue 16): unire i file di una cartella (Panel45), dividere un XML (Panel48),
+''' Scheda Utility: unire i file di una cartella (Panel45), dividere un XML (Panel48),
 ''' stampare i moduli (Panel44) sulla coda PDF di stubs/Stampante (i PDF vanno in ~/PDF).
 ''' Le finestre di scelta vengono confermate (OK) sul percorso impostato; l'anteprima di stampa viene chiusa e il documento che mostrava stampato.
 ''' </summary>
