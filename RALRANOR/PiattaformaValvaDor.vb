@@ -1,5 +1,5 @@
 ''' <summary>
-''' Finestra aperta come istanza predefinita da PictureBox121/122/123 (RALRANOR.39.vb). Il codice
+''' Finestra aperta come istanza predefinita da PictureBox121/122/123 (RALRANOR.ImportazioneItalRetailDcash.vb). Il codice
 ''' non mostra altro del suo contenuto.
 ''' </summary>
 Public Class PiattaformaValvaDor
