@@ -123,7 +123,7 @@ Partial Public Class RALRANOR
 
     Private Sub RALRANOR_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         If Aggiorna = 0 Then
-            If MsgBox("Si desidera esportare il database prima di chiudere?", 4) = MsgBoxResult.Yes Then
+            If MsgBox("Si desidera esportare il database prima di chiudere?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
                 EsportaDB()
             End If
         End If

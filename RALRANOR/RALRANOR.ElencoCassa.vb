@@ -196,7 +196,7 @@ Partial Public Class RALRANOR
     ''' Deletes every listed row still to send, after a confirmation.
     ''' </summary>
     Private Sub Button51_Click(sender As Object, e As EventArgs) Handles Button51.Click
-        If MsgBox("Eliminare Definitivamente tutti i documenti 'Da Inoltrare' dell'elenco?", 4) <> 6 Then
+        If MsgBox("Eliminare Definitivamente tutti i documenti 'Da Inoltrare' dell'elenco?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
             Exit Sub
         End If
         If CheckBox18.Checked = True Then

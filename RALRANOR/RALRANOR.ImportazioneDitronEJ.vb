@@ -19,9 +19,7 @@ Partial Public Class RALRANOR
 
     Private Sub Button67_Click(sender As System.Object, e As System.EventArgs) Handles Button67.Click
         Dim risposta As Integer = MsgBox("L'operazione potrebbe richiedere molto tempo. Procedere?", MsgBoxStyle.YesNo)
-        ' MsgBox returns a MsgBoxResult; comparing it with DialogResult.No works because both
-        ' enums give No the value 7.
-        If risposta = DialogResult.No Then
+        If risposta = MsgBoxResult.No Then
             Exit Sub
         End If
 
@@ -169,7 +167,7 @@ Partial Public Class RALRANOR
 
     Private Sub Button68_Click(sender As System.Object, e As System.EventArgs) Handles Button68.Click
         Dim risposta As Integer = MsgBox("L'operazione potrebbe richiedere molto tempo. Procedere?", MsgBoxStyle.YesNo)
-        If risposta = DialogResult.No Then
+        If risposta = MsgBoxResult.No Then
             Exit Sub
         End If
         ProgressBar7.Value = 0

@@ -170,9 +170,8 @@ Partial Public Class RALRANOR
         End If
 
         Dim Test As Integer
-        ' 4 shows Yes/No buttons, and 6 is the value returned for Yes.
-        Test = MsgBox("Modificare il Documento Selezionato?", 4)
-        If Test = 6 Then
+        Test = MsgBox("Modificare il Documento Selezionato?", MsgBoxStyle.YesNo)
+        If Test = MsgBoxResult.Yes Then
             ModificaRigaSelezionata()
         End If
 
@@ -208,7 +207,7 @@ Partial Public Class RALRANOR
         If objConnection.State = ConnectionState.Open Then
             objConnection.Close()
         End If
-        MsgBox("Il documento è stato modificato.", 64)
+        MsgBox("Il documento è stato modificato.", MsgBoxStyle.Information)
 
         RiempiListaDaTABCassa()
 
@@ -299,7 +298,7 @@ Partial Public Class RALRANOR
         End Try
 
         ContatoreCassaTotale = ProgressBar1.Maximum
-        MsgBox("Totale Fatture Inserite  : " & ContatoreInseriti & vbNewLine & "Totale Fatture Già Inserite Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Fatture Già Inserite da File : " & ContatoreStoricoTempCassa, 64)
+        MsgBox("Totale Fatture Inserite  : " & ContatoreInseriti & vbNewLine & "Totale Fatture Già Inserite Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Fatture Già Inserite da File : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
 
         ' The counters are zeroed after the summary so the next import reports only its own rows.
         ContatoreInseriti = 0
@@ -357,13 +356,13 @@ Partial Public Class RALRANOR
         If TextBox63.Text.Length = 16 Then
 
             If controlloCODFISC(TextBox63.Text) = True Then
-                MsgBox(TextBox63.Text & vbNewLine & vbNewLine & "Codice Fiscale Corretto.", 64)
+                MsgBox(TextBox63.Text & vbNewLine & vbNewLine & "Codice Fiscale Corretto.", MsgBoxStyle.Information)
             Else
-                MsgBox(TextBox63.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", 48)
+                MsgBox(TextBox63.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", MsgBoxStyle.Exclamation)
             End If
 
         Else
-            MsgBox(TextBox63.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", 48)
+            MsgBox(TextBox63.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", MsgBoxStyle.Exclamation)
         End If
 
     End Sub
@@ -387,12 +386,12 @@ Partial Public Class RALRANOR
         End If
 
         Dim Test As Integer
-        Test = MsgBox("Eliminare Definitivamente il documento selezionato?" & vbNewLine & "Sarà richiesta una seconda conferma prima di proseguire.", 4)
-        If Test = 6 Then
+        Test = MsgBox("Eliminare Definitivamente il documento selezionato?" & vbNewLine & "Sarà richiesta una seconda conferma prima di proseguire.", MsgBoxStyle.YesNo)
+        If Test = MsgBoxResult.Yes Then
 
             ' A second Yes is required before the row is deleted and the list reloaded.
-            Test = MsgBox("2° Conferma." & vbNewLine & "Eliminare Definitivamente il documento selezionato?", 4)
-            If Test = 6 Then
+            Test = MsgBox("2° Conferma." & vbNewLine & "Eliminare Definitivamente il documento selezionato?", MsgBoxStyle.YesNo)
+            If Test = MsgBoxResult.Yes Then
                 EliminaDocumento()
                 RiempiListaDaTABCassa()
             End If
@@ -419,7 +418,7 @@ Partial Public Class RALRANOR
             objConnection.Close()
         End If
 
-        MsgBox("Il documento è stato Eliminato.", 64)
+        MsgBox("Il documento è stato Eliminato.", MsgBoxStyle.Information)
     End Sub
 
     Private Sub RadioButton24_CheckedChanged(sender As Object, e As EventArgs) Handles RadioButton24.CheckedChanged
@@ -608,7 +607,7 @@ Partial Public Class RALRANOR
         End If
 
         ContatoreCassaTotale = ProgressBar1.Maximum
-        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Nesso : " & ContatoreStoricoTempCassa, 64)
+        MsgBox("Totale Scontrini Inseriti  : " & ContatoreInseriti & vbNewLine & "Totale Scontrini Già Inseriti Manualmente : " & ContatoreStoricoListaVendite & vbNewLine & "Totale Scontrini Già Inseriti da Nesso : " & ContatoreStoricoTempCassa, MsgBoxStyle.Information)
 
         ContatoreInseriti = 0
         ContatoreStoricoListaVendite = 0

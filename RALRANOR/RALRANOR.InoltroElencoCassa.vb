@@ -220,7 +220,7 @@ Partial Public Class RALRANOR
             MsgBox("Attenzione! Il documento selezionato non è stato ancora inoltrato!", 16 + 0)
             Exit Sub
         End If
-        If MsgBox("Inviare la Cancellazione del Documento Selezionato?", 4) <> 6 Then
+        If MsgBox("Inviare la Cancellazione del Documento Selezionato?", MsgBoxStyle.YesNo) <> MsgBoxResult.Yes Then
             Exit Sub
         End If
         If CheckBox18.Checked = True Then

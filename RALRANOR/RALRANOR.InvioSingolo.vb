@@ -94,9 +94,9 @@ Partial Public Class RALRANOR
     ''' </summary>
     Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         If TextBox20.Text.Length = 16 AndAlso controlloCODFISC(TextBox20.Text) = True Then
-            MsgBox(TextBox20.Text & vbNewLine & vbNewLine & "Codice Fiscale Corretto.", 64)
+            MsgBox(TextBox20.Text & vbNewLine & vbNewLine & "Codice Fiscale Corretto.", MsgBoxStyle.Information)
         Else
-            MsgBox(TextBox20.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", 48)
+            MsgBox(TextBox20.Text & vbNewLine & vbNewLine & "Codice Fiscale NON Corretto!", MsgBoxStyle.Exclamation)
         End If
         Button10_Click(sender, e)
     End Sub
