@@ -55,8 +55,8 @@ Partial Public Class RALRANOR
             Try
                 Cursor.Current = Cursors.WaitCursor
                 TCP00.DownloadFile("http://www.updates.example/public/Software/IFCSSTSIFCS/TORVALIOAggiornamentiRALRANOR.exe", percorso & ".tmp")
-                File.Delete(Application.StartupPath & "\TORVALIOAggiornamentiRALRANOR.exe")
-                File.Move(percorso & ".tmp", Application.StartupPath & "\TORVALIOAggiornamentiRALRANOR.exe")
+                File.Delete(percorso)
+                File.Move(percorso & ".tmp", percorso)
                 Cursor.Current = Cursors.Default
                 TCP00.Dispose()
             Catch ex As Exception

@@ -100,9 +100,7 @@ Partial Public Class RALRANOR
             MsgBox("Nessun File Selezionato.", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        If FolderBrowserDialog2.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then
-            Exit Sub
-        End If
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then Exit Sub
         If Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
             ColCF = CalcolaColonna(TextBox70.Text)
             ColDataX = CalcolaColonna(TextBox71.Text)

@@ -338,9 +338,7 @@ Partial Public Class RALRANOR
 
     Private Sub EsportaDB()
 
-        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then
-            Exit Sub
-        End If
+        If FolderBrowserDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
         Dim PercorsoEsportazione As String = FolderBrowserDialog1.SelectedPath
         ' With no folder chosen (dialog cancelled) nothing is exported, instead of the drive root.
         If System.IO.Directory.Exists(PercorsoEsportazione) = False Then Exit Sub

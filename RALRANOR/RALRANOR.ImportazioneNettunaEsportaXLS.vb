@@ -247,7 +247,7 @@ Partial Public Class RALRANOR
 
 
         ' Cancelling the dialog exports nothing, even though any earlier SelectedPath is kept.
-        If FolderBrowserDialog2.ShowDialog() <> System.Windows.Forms.DialogResult.OK Then Exit Sub
+        If FolderBrowserDialog2.ShowDialog() <> DialogResult.OK Then Exit Sub
 
         If System.IO.Directory.Exists(FolderBrowserDialog2.SelectedPath) Then
 
