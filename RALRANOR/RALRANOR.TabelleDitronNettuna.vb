@@ -325,11 +325,10 @@ Partial Public Class RALRANOR
                     Dim myReader3 As OleDbDataReader
                     myReader3 = myCMD3.ExecuteReader()
                     ' The first matching list row is taken. If no list exists for that card and
-                    ' day, Read returns False and the field access throws, which ends the whole
-                    ' loop.
-                    myReader3.Read()
+                    ' day, IDLista stays 0 and the UPDATE below leaves those rows unlinked.
+                    IDLista = 0
                     ' Column 1 of StoricoListaVendite is used as the document ID to store.
-                    IDLista = myReader3(1)
+                    If myReader3.Read() Then IDLista = myReader3(1)
                     myReader3.Close()
 
                     ' IDLista is an Integer read from the database, so concatenating it does not
