@@ -110,7 +110,12 @@ Partial Public Class RALRANOR
 
                 If Not TextBox74.Text.Replace(" ", "") = "" Then
 
-                    myPiva = xlWs.Cells(RigaAttuale, xcolumn5).Value.ToString.Replace(".", ",")
+                    Try
+                        myPiva = xlWs.Cells(RigaAttuale, xcolumn5).Value.ToString.Replace(".", ",")
+                    Catch ex As Exception
+                        RigheProblematiche = RigheProblematiche & "Problema nella riga " & RigaAttuale & vbNewLine
+                        myPiva = ""
+                    End Try
                     If IsNumeric(myPrezzoTotale) And IsNumeric(myPiva) Then
                         ' The total is the amount plus the VAT, because the CInt(1) factors change
                         ' nothing. For example, 10,50 + 2,31 gives 12,81. The result is stored
@@ -181,8 +186,8 @@ Partial Public Class RALRANOR
 
                     Dim mymeseDoc As String = ""
                     Dim mygiorno As String = ""
-                    ' The zero prefixes make dataEmissione come out as 2024-03-05 and not
-                    ' 2024-3-5.
+                    ' The zero prefixes make dataEmissione and dataPagamento come out as
+                    ' 2024-03-05 and not 2024-3-5.
                     If dataDocumento.Month < 10 Then
                         mymeseDoc = "0"
                     End If
@@ -201,7 +206,7 @@ Partial Public Class RALRANOR
                     myXML = myXML & vbTab & vbTab & vbTab & "<numDocumento>" & myNumCol & "</numDocumento>" & vbNewLine
                     myXML = myXML & vbTab & vbTab & "</numDocumentoFiscale>" & vbNewLine
                     myXML = myXML & vbTab & "</idSpesa>" & vbNewLine
-                    myXML = myXML & vbTab & "<dataPagamento>" & dataDocumento.Year & "-" & dataDocumento.Month & "-" & dataDocumento.Day & "</dataPagamento>" & vbNewLine
+                    myXML = myXML & vbTab & "<dataPagamento>" & dataDocumento.Year & "-" & mymeseDoc & dataDocumento.Month & "-" & mygiorno & dataDocumento.Day & "</dataPagamento>" & vbNewLine
                     myXML = myXML & vbTab & "<flagOperazione>" & "I" & "</flagOperazione>" & vbNewLine
                     myXML = myXML & vbTab & "<cfCittadino>" & myCF & "</cfCittadino>" & vbNewLine
                     myXML = myXML & vbTab & "<voceSpesa>" & vbNewLine
