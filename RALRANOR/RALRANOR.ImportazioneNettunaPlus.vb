@@ -202,11 +202,12 @@ Partial Public Class RALRANOR
 
         Do Until EOF(FileNum) = True
             Dim line As String = LineInput(FileNum).ToString
-            ' Fields are separated by semicolons. Only rows whose first, second and seventh fields
-            ' are numeric are stored, which drops headers and text lines.
+            ' Fields are separated by semicolons. Only rows with at least seven fields, whose
+            ' first, second and seventh fields are numeric, are stored, which drops headers and
+            ' text lines.
             Dim fields() As String = line.Split(Char.Parse(";"))
 
-            If fields.Count > 5 Then
+            If fields.Count > 6 Then
                 If IsNumeric(fields(1)) And IsNumeric(fields(0)) And IsNumeric(fields(6)) Then
                     ' Only the last three characters of the first field are kept as the device.
                     ' For example, 12345678 gives 678, so the field needs at least three

@@ -82,6 +82,14 @@ Public Class ImportTests
             "TOTALE EURO       12,50"}, "42|234|12,50")
     End Sub
 
+    ''' <summary>Nettuna 7000 Plus, CSV: righe sommate per scontrino; una riga di sei campi viene saltata.</summary>
+    Public Sub Nettuna7000Plus()
+        Importa("RadioButton48", ".csv", {"Matricola;Prezzo;Descrizione;Codice Fiscale;Data;Ora;Num.Scontrino", _
+            "72000123;5.00;FARMACO;" & CF & ";05/03/2025;10:30;42", _
+            "72000123;7.50;VISITA;" & CF & ";05/03/2025;10:30;42", _
+            "72000123;12.50;TOTALE;;05/03/2025;10:30"}, "42|123|12,50")
+    End Sub
+
     Public Sub SystemConnectionEleganceP8V()
         Importa("RadioButton49", ".txt", {"MATR. 99MEY012345", _
             "DOCUMENTOCOMMERCIALE", _
