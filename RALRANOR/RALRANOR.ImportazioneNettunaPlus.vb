@@ -471,9 +471,9 @@ Partial Public Class RALRANOR
         For ciclo = 0 To NumeroDocumentiSpesa - 1
             RigaDaScrivere = InizioFile
             RigaDaScrivere += nuovaconta(ciclo)
-            ' Files are named IFCS_XML(0).xml, IFCS_XML(1).xml and so on. If a file with the same
-            ' name already exists in the folder, the text is added to its end.
-            System.IO.File.AppendAllText(FolderBrowserDialog2.SelectedPath & "\IFCS_XML(" & ciclo & ").xml", RigaDaScrivere)
+            ' Files are named IFCS_XML(0).xml, IFCS_XML(1).xml and so on. A file with the same
+            ' name already in the folder is replaced.
+            System.IO.File.WriteAllText(FolderBrowserDialog2.SelectedPath & "\IFCS_XML(" & ciclo & ").xml", RigaDaScrivere)
             ProgressBar5.Value += 1
         Next
         MsgBox("File Suddiviso in " & NumeroDocumentiSpesa & " files.", MsgBoxStyle.Information)

@@ -23,7 +23,7 @@ Public Class UtilityTests
 
     ''' <summary>
     ''' Button58 e Button59: un XML con l'intestazione di 11 righe (opzionali e codici) e quattro
-    ''' documenti diventa quattro file, ognuno valido per lo schema e con il proprietario.
+    ''' documenti diventa quattro file, ognuno valido per lo schema e con il proprietario, anche divisi due volte.
     ''' </summary>
     Public Sub DividiXML()
         Dim f = Prepara()
@@ -41,6 +41,8 @@ Public Class UtilityTests
         File.WriteAllText(origine, testo & "</precompilata>" & vbCrLf)
         Campo(f, "OpenFileDialog1").FileName = origine
         Clicca(f, "Button58")
+        Clicca(f, "Button59")
+        ' Una seconda divisione nella stessa cartella sostituisce i file.
         Clicca(f, "Button59")
         Verifica(Directory.GetFiles(Cartella(), "IFCS_XML(*).xml").Length = 4, "quattro file: " & String.Join(" | ", Messaggi))
         For n = 0 To 3
