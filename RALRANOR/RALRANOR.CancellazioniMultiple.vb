@@ -544,6 +544,7 @@ Partial Public Class RALRANOR
     End Sub
 
     Private Sub GeneraFileUnico()
+        If TextBox77.Text = "" Then Exit Sub
         Dim testo As String = ""
         Dim fileunico As String
         Dim telaggiungo As String = ""

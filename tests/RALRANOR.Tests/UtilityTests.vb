@@ -6,13 +6,16 @@
 Public Class UtilityTests
     Private Shared WithEvents Chiusore As Timer
 
-    ''' <summary>Sfoglia (Button56) e Genera un UNICO File (Button57): tre .txt in uno, il .csv resta fuori.</summary>
+    ''' <summary>Sfoglia (Button56) e Genera un UNICO File (Button57): tre .txt in uno, il .csv resta fuori; senza cartella nulla.</summary>
     Public Sub UnisciFile()
         Dim f = Prepara()
         For Each n In {"a", "b", "c"}
             File.WriteAllText(Path.Combine(Cartella(), n & ".txt"), "riga " & n)
         Next
         File.WriteAllText(Path.Combine(Cartella(), "d.csv"), "riga d")
+        ' Senza cartella scelta non si crea nulla.
+        Clicca(f, "Button57")
+        Verifica(Messaggi.Count = 0, "senza cartella: " & String.Join(" | ", Messaggi))
         Clicca(f, "Button56")
         Clicca(f, "Button57")
         Dim unici = Directory.GetFiles(Cartella(), "IFCS_File_UNICO(txt)_*.txt")
