@@ -731,11 +731,14 @@ Partial Public Class RALRANOR
                     If line.Contains("TOTALE COMPLESSIVO") Then
                         Prezzo = line.Replace("TOTALE COMPLESSIVO", "").Replace(" ", "")
                     End If
-                    ' Any line with ':' other than these three kinds is taken as the date line.
-                    ' The date is the ten characters at columns 15 to 24, so the line needs at
-                    ' least 25 characters.
+                    ' Any line with ':' other than these three kinds is tried as the date line.
+                    ' The date is the ten characters at columns 15 to 24; a line that holds no
+                    ' date there leaves the date read before.
                     If line.Contains(":") And Not line.Contains("Documento di riferimento") And Not line.Contains("%") And Not line.Contains("DGFE") Then
-                        Data = CDate(line.Substring(15, 10))
+                        Try
+                            Data = CDate(line.Substring(15, 10))
+                        Catch ex As Exception
+                        End Try
                     End If
                     If line.Contains("DOCUMENTO N.") Then
                         ' Takes nine characters from column 26, with spaces kept.

@@ -138,6 +138,7 @@ Public Class ImportModelliCTests
             Space(15) & "05-03-2025 10:30", _
             "DOCUMENTO N." & Space(14) & "0001-0042", _
             "C.F. Cliente " & CF, _
+            "PAGAMENTO: CONTANTI", _
             "TOTALE COMPLESSIVO     12,50", _
             " *** RCH PRINT F" & Space(12) & "123 ***"}, "0001-0042|123|12,50")
     End Sub
