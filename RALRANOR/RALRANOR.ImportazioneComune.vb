@@ -349,6 +349,7 @@ Partial Public Class RALRANOR
             myCommand.Parameters.Add("@DataEmissione", OleDbType.Date).Value = DataSC
             myCommand.Parameters.AddWithValue("@TotaleLMN", TotaleSC)
             myReader = myCommand.ExecuteReader()
+            myReader.Close()
             Me.ContatoreInseriti = Me.ContatoreInseriti + 1
         End If
         Me.ContatoreCassaTotale = Me.ContatoreCassaTotale + 1
