@@ -378,11 +378,12 @@ Partial Public Class RALRANOR
             Dim stringaSQL = "INSERT INTO SistemaTSEsito (Protocollo,Descrizione,DataEsito,"
             stringaSQL += "CodiceEsito,CodiceErrore,FileAllegato,CodER,DesER)"
             stringaSQL += " VALUES "
-            stringaSQL = stringaSQL & " ('" & Protocollo & "','" & DesEsito & "',#" & DataEsito & "#,"
+            stringaSQL = stringaSQL & " ('" & Protocollo & "','" & DesEsito & "',?,"
             stringaSQL = stringaSQL & "'" & CodEsito & "','" & IDErrore & "','" & FileAllegato & "','" & CodER.Replace("'", "''") & "','" & DesER.Replace("'", "''") & "')"
 
             'Creao il comando
             Dim comando As New OleDb.OleDbCommand(stringaSQL, objConnection)
+            comando.Parameters.Add("@DataEsito", OleDbType.Date).Value = CDate(DataEsito)
             'eseguo l'INSERT
             Dim cmdDataAdapter1 As OleDbDataAdapter = comando.ExecuteScalar
 
