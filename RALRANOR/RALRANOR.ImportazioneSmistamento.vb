@@ -243,13 +243,10 @@ Partial Public Class RALRANOR
             End If
 
 
-        End If
 
         'Caricamento file NOME CASSA: system_connection
         If RadioButton49.Checked = True Then
 
-            ' This branch and every one after it sit outside the CheckBox18 test, so they also run
-            ' when loading from CD.
             CaricaFileDaSystemConnectionEleganceP8V(TextBox50.Text)
 
         End If
@@ -538,6 +535,7 @@ Partial Public Class RALRANOR
             CaricaFileDaBig3Touch(TextBox50.Text)
 
 
+        End If
         End If
 
 

@@ -18,9 +18,11 @@ Public Class ExcelTests
                            New Object() {"F1", #3/5/2024#, 12.5, "Mario Rossi", CF1},
                            New Object() {"F2", "15/03/2024", "100,00", "Matteo Moretti", CF2},
                            New Object() {"Totale", "", 112.5}})
+        ' Un modello ancora scelto (Micrelec M110) non legge anche lui il file.
+        Campo(f, "RadioButton52").Checked = True
         Campo(f, "CheckBox18").Checked = True
         Importa(f, foglio)
-        Verifica(Messaggi.Any(Function(m) m.StartsWith("Totale Fatture Inserite  : 2")), "riepilogo: " & String.Join(" | ", Messaggi))
+        Verifica(Messaggi.Where(Function(m) m.StartsWith("Totale ")).Count() = 1 AndAlso Messaggi.Any(Function(m) m.StartsWith("Totale Fatture Inserite  : 2")), "riepilogo: " & String.Join(" | ", Messaggi))
         VerificaRighe("StoricoTempIxvero", {"F1", #3/5/2024#, 12.5, CF1, "1"}, {"F2", #3/15/2024#, 100.0, CF2, "1"})
     End Sub
 
